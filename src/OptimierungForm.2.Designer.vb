@@ -1,0 +1,4 @@
+Partial Class OptimierungForm
+    Inherits System.Windows.Forms.Form
+
+End Class
