@@ -115,7 +115,7 @@ Public Class AusreisserForm
 
                     ' A + 1 turns the 0-based grid row into the 1-based list index. Status 1 marks
                     ' the entry.
-                    model1.Netz1.AusreisserListeSetStatus(A + 1, 1)
+                    model1.Netz1.AusreisserListeSetStatus(A + 1) = 1
 
                 End If
             Next
@@ -132,7 +132,7 @@ Public Class AusreisserForm
             For A = 0 To .RowCount - 1
                 If DataGridView1.SelectedRows.Contains(.Rows(A)) Then
 
-                    model1.Netz1.AusreisserListeSetStatus(A + 1, 0)
+                    model1.Netz1.AusreisserListeSetStatus(A + 1) = 0
 
                 End If
             Next

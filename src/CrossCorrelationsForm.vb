@@ -96,7 +96,7 @@ Partial Public Class CrossCorrelationsForm
 
             For j = 1 To .NNParamsges - 1
                 ' The diagonal is 1 only for eligible parameters; ineligible ones keep 0.
-                If .NNClnum(j) = 0 And .Typ(j) <> "K" And .NNAnzahl(j) > 3 Then
+                If .NNClnum(j) = 0 And .NNEA(j) <> "K" And .NNAnzahl(j) > 3 Then
                     R(j, j) = 1
                 End If
                 For k = j + 1 To .NNParamsges
@@ -111,7 +111,7 @@ Partial Public Class CrossCorrelationsForm
                         ' .corr file is written, so the next open recomputes.
                         If ProgressForm1.Cancel = True Then Exit Sub
                     End If
-                    If .Typ(j) = "K" Or .Typ(k) = "K" Or .NNClnum(j) > 0 Or .NNClnum(k) > 0 Or .NNAnzahl(j) < 4 Or .NNAnzahl(k) < 4 Then  'K=Klassen
+                    If .NNEA(j) = "K" Or .NNEA(k) = "K" Or .NNClnum(j) > 0 Or .NNClnum(k) > 0 Or .NNAnzahl(j) < 4 Or .NNAnzahl(k) < 4 Then  'K=Klassen
                         ' R(k, j) is not written here and keeps the 0 from ReDim.
                         R(j, k) = 0
                     Else
@@ -736,5 +736,14 @@ Partial Public Class CrossCorrelationsForm
 
     Private Sub CrossCorrelationsForm_GotFocus(sender As Object, e As EventArgs) Handles MyBase.GotFocus
         ClearGrids()
+    End Sub
+    ' The plot routines below are filled by the data issue.
+    Private Sub ScatterPlot()
+    End Sub
+
+    Private Sub CorrelationPlot()
+    End Sub
+
+    Private Sub OptInputPlot()
     End Sub
 End Class

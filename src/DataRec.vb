@@ -683,6 +683,15 @@ Partial Public Class DataRec
         End Try
     End Function
 
+    ''' <summary>
+    ''' One linear pass: InPut is compressed to PCValue by the X2PC module and expanded again to
+    ''' OutPut by the PC2X module, so it works from the loaded .mod modules alone.
+    ''' </summary>
+    Private Sub EvalLin0()
+        X2PC_UserModule.nnfunction(InPut, PCValue)
+        PC2X_UserModule.nnfunction(PCValue, OutPut)
+    End Sub
+
     Public Sub EvalLin()
 
         'LinEvalButton.click and Expand value

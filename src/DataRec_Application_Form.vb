@@ -1196,4 +1196,7 @@ Public Class DataRec_Application_Form
 #End Region
     Dim MouseMoveParamNr As Integer
 
+    ' Filled by the data reconciliation issue.
+    Private Sub ShowVLPlot()
+    End Sub
 End Class

@@ -515,7 +515,7 @@ Public Class DataRec_Create_Form
                 K_parameter = 0
 
                 For j = 1 To .paramsges
-                    If .Param(j) = "K" Then
+                    If .NNEA(j) = "K" Then
                         K_parameter = 1
                         Exit For
                     End If

@@ -446,7 +446,7 @@ Public Class DatenBlattForm
         End If
 
         sEinheit = ""
-        If model.ParStatistic(sc) <> "K" Or RadioButton1.Checked Then
+        If model.NNEA(sc) <> "K" Or RadioButton1.Checked Then
             sEinheit = InputBox(All_Labels(1412, Language), All_Labels(1413, Language))
         Else
             ' ListBox1 index 0 to 3 selects second, minute, hour, day. With no selection, sEinheit
@@ -479,7 +479,7 @@ Public Class DatenBlattForm
                 untere = (1 - dVal) * sEinheit
                 obere = (1 + dVal) * sEinheit
 
-                If model.ParStatistic(sc) <> "K" Then
+                If model.NNEA(sc) <> "K" Then
                     For ir = 2 To DatenZeilen
                         ' If either neighbour is not numeric, a break is always set there.
                         If IsNumeric(DBData(ir - 1, sc)) And IsNumeric(DBData(ir, sc)) Then

@@ -113,10 +113,10 @@ Partial Module ExcelCommunicationModule
 
                     .Cells(Zeile, 2).Value = model1.Netz1.ParameterNames(i)
 
-                    If model1.Netz1.Typ(i) = "E" And model1.Netz1.NNAP(i) = "A" Then
+                    If model1.Netz1.NNEA(i) = "E" And model1.Netz1.NNAP(i) = "A" Then
                         .Cells(Zeile, 2).interior.colorindex = 8
                     End If
-                    If model1.Netz1.Typ(i) = "A" And model1.Netz1.NNAP(i) = "A" Then
+                    If model1.Netz1.NNEA(i) = "A" And model1.Netz1.NNAP(i) = "A" Then
                         .Cells(Zeile, 2).interior.colorindex = 43
                     End If
 
@@ -132,7 +132,7 @@ Partial Module ExcelCommunicationModule
 
                         ' Type "K" overwrites the minimum written above and clears columns 4 to 7
                         ' in the loop below, so these steps must stay after the numeric writes.
-                        If model1.Netz1.Typ(i) = "K" Then
+                        If model1.Netz1.NNEA(i) = "K" Then
                             .Cells(Zeile, 3).Value = All_Labels(734, Language)
                         End If
 
@@ -146,7 +146,7 @@ Partial Module ExcelCommunicationModule
                         .Cells(Zeile, 7).Value = XFormat(model1.Netz1.NNMedian(i), 4)
 
                         For j = 4 To 7
-                            If model1.Netz1.Typ(i) = "K" Then
+                            If model1.Netz1.NNEA(i) = "K" Then
                                 .Cells(Zeile, j).Value = ""
                             End If
                         Next j

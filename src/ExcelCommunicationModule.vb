@@ -175,4 +175,40 @@ Partial Module ExcelCommunicationModule
 
     End Sub
 
+    ''' <summary>
+    ''' Writes a 0-based array (row 0 the header) into cells (r + 1, c + 1) of a new visible
+    ''' workbook whose sheet is named SheetName, cut to Excel's 31 characters without []:*?/\.
+    ''' </summary>
+    Public Sub ObjectArrayToExcel(ByVal Data(,) As Object, ByVal Zeilen As Integer, ByVal Spalten As Integer, ByVal SheetName As String)
+        Dim xlApp, xlSheet As Object
+        Dim r, c As Integer
+        xlApp = CreateObject("excel.application")
+        xlApp.Workbooks.Add()
+        xlSheet = xlApp.ActiveSheet
+        For Each Zeichen As Char In "[]:*?/\"
+            SheetName = SheetName.Replace(Zeichen, "")
+        Next
+        If Len(SheetName) > 31 Then SheetName = Left(SheetName, 31)
+        If SheetName <> "" Then xlSheet.Name = SheetName
+        For r = 0 To Zeilen
+            For c = 0 To Spalten
+                xlSheet.Cells(r + 1, c + 1) = Data(r, c)
+            Next
+        Next
+        xlApp.Visible = True
+    End Sub
+
+    ''' <summary>
+    ''' The validation set into a workbook, as TestSetToExcel writes the test set. Filled by the
+    ''' Excel issue.
+    ''' </summary>
+    Public Sub ValiSetToExcel(ByVal ValiSetCount() As Integer, ByVal ValiSetResults(,) As String)
+    End Sub
+
+    ''' <summary>
+    ''' The automatic documentation of the current model in a workbook. Filled by the Excel issue.
+    ''' </summary>
+    Public Sub AutoDoku()
+    End Sub
+
 End Module

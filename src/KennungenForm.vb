@@ -55,6 +55,21 @@ Public Class KennungenForm
         DataGridView1.ClearSelection()
     End Sub
 
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim i As Integer
+
+        With DataGridView1
+            For i = 0 To .RowCount - 1
+                If .SelectedRows.Contains(.Rows(i)) Then
+                    ' Row i maps to parameter i + 1; "E" makes an identifier an input again.
+                    model1.Netz1(i + 1) = "E"
+                End If
+            Next
+        End With
+        KennungenAusgabe()
+        DataGridView1.ClearSelection()
+    End Sub
+
     Private Sub KennungenForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         KennungenAusgabe()
     End Sub

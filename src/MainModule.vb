@@ -91,6 +91,14 @@ Module MainModule
     Public LoadNetFileName As String
 
     ''' <summary>
+    ''' The values of Language: 3 selects the German label column, 4 the English one.
+    ''' </summary>
+    Public Enum MultiLanguage
+        deutsch = 3
+        english = 4
+    End Enum
+
+    ''' <summary>
     ''' Startup order matters: ReadDefaults sets Language before any label is used,
     ''' ReadLastApplications sets FirstStart before it is tested, and the menu texts are set only
     ''' after the language may have been chosen.
@@ -620,6 +628,9 @@ Module MainModule
 
         End Try
 
+    End Function
+    Public Function Extensionfile(ByVal filen As String) As String
+        Return NNToolNet.Extensionfile(filen)
     End Function
 
     ''' <summary>

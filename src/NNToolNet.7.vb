@@ -272,7 +272,7 @@ Partial Public Class NNToolNet
         For param = 1 To paramsges
             ' Switched-off parameters become passive, then NetReset rebuilds the structure and
             ' resets iozuordnung to all allowed.
-            If AvailNumberParam(param) < MinCount Then ap(param) = "P"
+            If anzahl(param) < MinCount Then ap(param) = "P"
         Next param
         NetReset()
     End Sub

@@ -169,7 +169,7 @@ Public Class OnLineApplicationForm
             DGV2.Rows(0).Cells(4).Value = .RegisterFileColumnCounts
             For i = 1 To Netzanzahl
                 DGV2.Rows(i).Cells(0).Value = i
-                DGV2.Rows(i).Cells(1).Value = .Item(i)
+                DGV2.Rows(i).Cells(1).Value = .NetPath(i)
                 DGV2.Rows(i).Cells(2).Value = .NetApplication(i)
                 DGV2.Rows(i).Cells(2).Style.BackColor = Color.LightBlue
                 If .NetType(i) = 2 Then

@@ -155,4 +155,19 @@ Partial Public Class OptimierungForm
         ClearGrids()
     End Sub
 
+    ' The members below are filled by the optimisation issue.
+    Private Sub FreieParamAusgabe()
+    End Sub
+
+    Private Sub UebersichtAusgabe()
+    End Sub
+
+    Private Sub OptionenAusgabe()
+    End Sub
+
+    Private Function Konsistenzcheck() As Integer
+    End Function
+
+    Private Function GetWorkingDir() As String
+    End Function
 End Class

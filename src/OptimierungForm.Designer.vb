@@ -143,4 +143,9 @@ Partial Class OptimierungForm
     Friend WithEvents Label14 As Windows.Forms.Label
     Friend WithEvents TextBox13 As Windows.Forms.TextBox
     Friend WithEvents Label13 As Windows.Forms.Label
+    'Filled by the optimisation issue.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+    End Sub
+
 End Class

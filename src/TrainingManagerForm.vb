@@ -203,19 +203,19 @@ TestStart:
             'input classnames:
             For A = 1 To .InputCount
                 ResultString = CStr(A) & vbTab
-                ResultString &= .get_InputParentIndex(A) & vbTab & vbTab
-                ResultString &= .get_InputNames(A) & vbTab & vbTab & vbTab & vbTab
-                ResultString &= .get_InputClNum(A) & vbTab
+                ResultString &= .InputParentIndex(A) & vbTab & vbTab
+                ResultString &= .InputNames(A) & vbTab & vbTab & vbTab & vbTab
+                ResultString &= .InputClNum(A) & vbTab
                 ' Min and max appear only for continuous inputs (ClNum 0). Classified inputs
                 ' instead get one line per class name below, indented by eight tabs.
-                If .get_InputClNum(A) = 0 Then
-                    ResultString &= .get_InputMin(A) & vbTab
-                    ResultString &= .get_InputMax(A) & vbTab
+                If .InputClNum(A) = 0 Then
+                    ResultString &= .InputMin(A) & vbTab
+                    ResultString &= .InputMax(A) & vbTab
                 End If
                 writer.WriteLine(ResultString)
-                If .get_InputClNum(A) > 0 Then
-                    For n = 1 To .get_InputClNum(A)
-                        ResultString = vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & .get_InputClNames(A, n)
+                If .InputClNum(A) > 0 Then
+                    For n = 1 To .InputClNum(A)
+                        ResultString = vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & .InputClNames(A, n)
                         writer.WriteLine(ResultString)
                     Next
                 End If
@@ -231,17 +231,17 @@ TestStart:
             writer.WriteLine(ResultString)
             For A = 1 To .OutputCount
                 ResultString = CStr(A) & vbTab
-                ResultString &= .get_OutputParentIndex(A) & vbTab & vbTab
-                ResultString &= .get_OutputNames(A) & vbTab & vbTab & vbTab & vbTab
-                ResultString &= .get_OutputClNum(A) & vbTab
-                If .get_OutputClNum(A) = 0 Then
-                    ResultString &= .get_OutputMin(A) & vbTab
-                    ResultString &= .get_OutputMax(A) & vbTab
+                ResultString &= .OutputParentIndex(A) & vbTab & vbTab
+                ResultString &= .OutputNames(A) & vbTab & vbTab & vbTab & vbTab
+                ResultString &= .OutputClNum(A) & vbTab
+                If .OutputClNum(A) = 0 Then
+                    ResultString &= .OutputMin(A) & vbTab
+                    ResultString &= .OutputMax(A) & vbTab
                 End If
                 writer.WriteLine(ResultString)
-                If .get_OutputClNum(A) > 0 Then
-                    For n = 1 To .get_OutputClNum(A)
-                        ResultString = vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & .get_OutputClNames(A, n)
+                If .OutputClNum(A) > 0 Then
+                    For n = 1 To .OutputClNum(A)
+                        ResultString = vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & .OutputClNames(A, n)
                         writer.WriteLine(ResultString)
                     Next
                 End If
@@ -313,7 +313,7 @@ TestStart:
                     writer.WriteLine("")
                     ' One block per thread slot, labelled with the range's FinalNode. It uses the
                     ' lsanz and tsanz values of Netz1, which SaveNet filled for that node.
-                    ResultString = "Outputnode: " & FinalNode & "   " & .get_OutputNodeNames(FinalNode)
+                    ResultString = "Outputnode: " & FinalNode & "   " & .OutputNodeNames(FinalNode)
                     writer.WriteLine(ResultString)
                     ResultString = "  Training Records: " & .lsanz(FinalNode)
                     writer.WriteLine(ResultString)
@@ -353,7 +353,7 @@ TestStart:
                 ' ErrNodeW 5 and errbest 0.2 give (1 + 0.2) * 0.2 = 0.24.
                 Rangefehler = (1 + .nbest(A) * .ErrNodeW / 100) * .errbest(A)
                 ResultString &= Format(Rangefehler, "0.0000") & vbTab & vbTab
-                ResultString &= .get_OutputNodeNames(A)
+                ResultString &= .OutputNodeNames(A)
                 writer.WriteLine(ResultString)
                 i = i + .nbest(A)
             Next
@@ -509,7 +509,7 @@ TestStart:
                     Ausgabe = False
                     ' Class outputs (ClNum > 0) are written with eight decimals, and all others go
                     ' through Sformat with 4.
-                    If model1.Netz1.get_OutputClNum(model1.Netz1.get_OutputNodeOutput(i)) > 0 Then Ausgabe = True
+                    If model1.Netz1.OutputClNum(model1.Netz1.OutputNodeOutput(i)) > 0 Then Ausgabe = True
                     For A = 1 To .datages
                         ' Only records with LernTestMatrixKnoten(A, i) > 0 are written, one per
                         ' line, node by node in ascending order. A reader must apply the same
@@ -536,7 +536,7 @@ TestStart:
                     FinalNode = All_ONT(NextTaskIndex).FinalNode
                     For i = InitialNode To FinalNode
                         Ausgabe = False
-                        If model1.Netz1.get_OutputClNum(model1.Netz1.get_OutputNodeOutput(i)) > 0 Then Ausgabe = True
+                        If model1.Netz1.OutputClNum(model1.Netz1.OutputNodeOutput(i)) > 0 Then Ausgabe = True
                         For A = 1 To .datages
                             If .LernTestMatrixKnoten(A, i) > 0 Then
                                 If Ausgabe = True Then
@@ -790,7 +790,7 @@ TestStart:
                             ' all targets, with empty entries counting as 0: 4 targets with two at
                             ' 50 % give 25 %.
                             ZWArr = WorkingStatus(A).Split(";")
-                            MonitorForm1.DataGridView1.Rows(A - 1).Cells(0).Value = model1.Netz1.get_OutputNodeNames(ZWArr(0))
+                            MonitorForm1.DataGridView1.Rows(A - 1).Cells(0).Value = model1.Netz1.OutputNodeNames(ZWArr(0))
                             MonitorForm1.DataGridView1.Rows(A - 1).Cells(1).Value = ZWArr(1)
                             MonitorForm1.DataGridView1.Rows(A - 1).Cells(2).Value = ZWArr(2)
                             MonitorForm1.DataGridView1.Rows(A - 1).Cells(3).Value = ZWArr(3)
@@ -869,7 +869,7 @@ TestStart:
                         .Columns(4).HeaderText = "Work Finished"
                         For A = 1 To model1.Netz1.OutputNodeCount
                             .Rows(A - 1).HeaderCell.Value = CStr(A)
-                            .Rows(A - 1).Cells(0).Value = model1.Netz1.get_OutputNodeNames(A)
+                            .Rows(A - 1).Cells(0).Value = model1.Netz1.OutputNodeNames(A)
                         Next A
                     End With
                 Else
@@ -885,7 +885,7 @@ TestStart:
                         .Columns(3).HeaderText = "Work Finished"
                         For A = 1 To model1.Netz1.OutputNodeCount
                             .Rows(A - 1).HeaderCell.Value = CStr(A)
-                            .Rows(A - 1).Cells(0).Value = model1.Netz1.get_OutputNodeNames(A)
+                            .Rows(A - 1).Cells(0).Value = model1.Netz1.OutputNodeNames(A)
                         Next A
                     End With
                 End If

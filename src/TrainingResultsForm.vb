@@ -356,4 +356,22 @@ Public Class TrainingResultsForm
 
         End With
     End Sub
+    ' The plot routines below are filled by the training issue.
+    Private Sub ScatterPlotTestSet()
+    End Sub
+
+    Private Sub ScatterPlotLernSet()
+    End Sub
+
+    Private Sub VerlaufsPlotTestSet()
+    End Sub
+
+    Private Sub VerlaufsPlotLernSet()
+    End Sub
+
+    Private Sub HistogrammTestSet()
+    End Sub
+
+    Private Sub HistogrammLernSet()
+    End Sub
 End Class

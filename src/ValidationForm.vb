@@ -303,4 +303,10 @@ Partial Public Class ValidationForm
     End Sub
 
 
+    ' The plot routines below are filled by the nets issue.
+    Private Sub ScatterPlotValiSet()
+    End Sub
+
+    Private Sub VerlaufsPlotValiSet()
+    End Sub
 End Class

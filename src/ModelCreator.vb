@@ -1,0 +1,433 @@
+''' <summary>
+''' The program's hub: holds the current net and opens the job windows as children of the main
+''' window. The menu handlers of MDIParent1 call these members.
+''' </summary>
+Public Class ModelCreator
+
+    Public Netz1 As New NNToolNet
+    ''' <summary>
+    ''' The folder of the executable, where the data files, the examples and the outside
+    ''' programs lie. Set here, because ReadDefaults reads it before anything else runs.
+    ''' </summary>
+    Public installverz As String = IO.Path.GetDirectoryName(GetType(ModelCreator).Assembly.Location)
+    Public PatFile As String = ""
+    Public DscFile As String = ""
+    Public CobFile As String = ""
+    ''' <summary>
+    ''' True while an input optimisation run trains; StartLernen then shows no results.
+    ''' </summary>
+    Public InpOptRun As Boolean
+    ''' <summary>
+    ''' The stage Freigeben set last.
+    ''' </summary>
+    Private Stand As Integer
+
+    Public ReadOnly Property path As String
+        Get
+            Return Netz1.path
+        End Get
+    End Property
+
+    Public ReadOnly Property applicationname As String
+        Get
+            Return Netz1.applicationname
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Greys out every menu item and toolbar button that needs loaded data, an analysis or a
+    ''' net. Freigeben enables them again stage by stage.
+    ''' </summary>
+    Public Sub AbBlenden()
+        Freigeben(0)
+    End Sub
+
+    ''' <summary>
+    ''' Stage 0: nothing loaded, 1: data loaded, 2: data analysed, 3: net trained or loaded.
+    ''' Each stage enables its own items and those of the stages below.
+    ''' </summary>
+    Private Sub Freigeben(ByVal Stufe As Integer)
+        Stand = Stufe
+        With mdi
+            For Each Item As ToolStripItem In {.DatenblattToolStripMenuItem, .DatenverlaufToolStripMenuItem,
+                    .KennungenDeaktivierenToolStripMenuItem, .KennungenToolStripButton, .AnalyseToolStripMenuItem,
+                    .AnalyseToolStripButton, .DatenUnterbrechungenMenuItem, .ParameterGlaettenToolStripMenuItem,
+                    .DatenfileReduzierenToolStripMenuItem, .DataReconciliationToolStripMenuItem}
+                Item.Enabled = Stufe >= 1
+            Next
+            For Each Item As ToolStripItem In {.ParameterSetzenToolStripMenuItem, .ParameterSetzenToolStripButton,
+                    .CrossCorrelationsToolStripMenuItem, .OptimaleEingaengeToolStripMenuItem, .TotzeitenToolStripMenuItem,
+                    .LernparameterSetzenToolStripMenuItem, .LernParameterToolStripButton, .LernvorgangStartenToolStripMenuItem,
+                    .StartLernenToolStripButton, .InputOptimierungslaufToolStripMenuItem}
+                Item.Enabled = Stufe >= 2
+            Next
+            For Each Item As ToolStripItem In {.PrognoseLernsetToolStripMenuItem, .TestSetToolStripButton,
+                    .PrognosePatFileToolStripMenuItem, .PrognoseValidationsetToolStripMenuItem, .AusreisserToolStripMenuItem,
+                    .AusreisserToolStripButton1, .EinflussanalyseToolStripMenuItem, .EinflussAnalyseToolStripButton,
+                    .EinflussplotToolStripMenuItem, .EinflussPlotToolStripButton, .AutodokuToolStripMenuItem,
+                    .AutoDokuToolStripButton, .MischpultToolStripMenuItem, .MischPultToolStripButton,
+                    .OptimierungToolStripMenuItem, .OptimierungToolStripButton1, .VersuchsplanungToolStripMenuItem,
+                    .VersuchsplanungToolStripButton, .DynaSimToolStripMenuItem, .DynaSimToolStripButton,
+                    .NetzSpeichernUnterToolStripMenuItem}
+                Item.Enabled = Stufe >= 3
+            Next
+            If Stufe = 0 Then
+                .ToolStripStatusLabel.Text = ""
+                .ToolStripStatusLabel1.Text = ""
+                .ToolStripStatusLabel2.Text = ""
+            Else
+                .ToolStripStatusLabel.Text = Netz1.path & "\" & Netz1.applicationname
+                .ToolStripStatusLabel1.Text = Netz1.NNDatages & If(Language = 4, " records, ", " Datensätze, ") &
+                    Netz1.NNParamsges & " Parameter"
+                .ToolStripStatusLabel2.Text = ""
+                If Stufe >= 2 Then .ToolStripStatusLabel2.Text = If(Language = 4, "analysed", "analysiert")
+                If Stufe >= 3 Then .ToolStripStatusLabel2.Text = If(Language = 4, "net ready", "Netz bereit")
+            End If
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Opens model1.PatFile into a fresh net that takes the training defaults.
+    ''' </summary>
+    Public Sub LoadPatfile()
+        AbBlenden()
+        Netz1 = New NNToolNet
+        With Netz1
+            .MinInnerNodes = defmininnere
+            .MaxInnerNodes = defmaxinnere
+            .MinLernSteps = defminlern
+            .MaxLernSteps = defmaxlern
+            .LernStepSize = defsteplern
+            .TestSetShare = deftestsetanteil
+            .MultiThreading = DefMultiThreading
+            If Not .NNOpenPatfileF(PatFile) Then
+                MsgBox(.NNErrorMessage)
+                Exit Sub
+            End If
+        End With
+        Freigeben(1)
+    End Sub
+
+    Public Sub DatenBlatt()
+        If Stand < 1 Then Exit Sub
+        If DBFormCounter < 1 Then DBForm = New DatenBlattForm
+        ShowChild(DBForm)
+    End Sub
+
+    Public Sub NetzLaden()
+        AbBlenden()
+        Netz1 = New NNToolNet
+        If Not Netz1.NNLoadF(DscFile) Then
+            MsgBox(All_Labels(159, Language) & DscFile)
+            Exit Sub
+        End If
+        NewLastApplication(DscFile)
+        Freigeben(3)
+    End Sub
+
+    ''' <summary>
+    ''' Writes the net's description, weights and learn/test split under the new name and copies
+    ''' its data file there, so the saved net loads on its own.
+    ''' </summary>
+    Public Sub NetzSpeichernUnter(ByVal FileName As String)
+        Dim OldPat As String = Netz1.path & "\" & Netz1.applicationname & ".pat"
+        Netz1.path = PathFile(FileName)
+        Netz1.applicationname = AppFile(FileName)
+        Dim NewPat As String = Netz1.path & "\" & Netz1.applicationname & ".pat"
+        If OldPat <> NewPat Then FileCopy(OldPat, NewPat)
+        Netz1.rausschreiben_dsc()
+        Netz1.Write_WgtFile()
+        Netz1.write_lt_matrix()
+        NewLastApplication(FileName)
+        Freigeben(3)
+    End Sub
+
+    Public Sub kennungen()
+        If KennungenFormCounter < 1 Then Kennung = New KennungenForm
+        ShowChild(Kennung)
+    End Sub
+
+    Public Sub Analyse()
+        Netz1.Analyse()
+        Freigeben(2)
+        ShowAnalyseResults()
+    End Sub
+
+    Public Sub ShowAnalyseResults()
+        If Analyseformcounter < 1 Then Analyseform1 = New AnalyseForm
+        Analyseform1.DatenAnalyseAusgabe()
+        Analyseform1.IOAusgabe()
+        ShowChild(Analyseform1)
+    End Sub
+
+    ''' <summary>
+    ''' The training settings stand on the last page of the analysis window.
+    ''' </summary>
+    Public Sub LernParameterSetzen()
+        ShowAnalyseResults()
+        Analyseform1.TabControl1.SelectedIndex = Analyseform1.TabControl1.TabCount - 1
+    End Sub
+
+    ''' <summary>
+    ''' Asks for the dead-time steps of the active parameters (e.g. "1;2") and expands the data
+    ''' with the shifted copies. Analyse is not run again, as it would undo the expansion.
+    ''' </summary>
+    Public Sub TotZeitenSetzen()
+        Dim i, k, Zeile As Integer
+        Dim Eingabe As String
+        With Netz1
+            For i = 1 To .NNParamsges
+                If .NNAP(i) = "A" Then Zeile += 1
+            Next
+            .TotZeitArrayInitialize(Zeile)
+            Zeile = 0
+            For i = 1 To .NNParamsges
+                If .NNAP(i) <> "A" Then Continue For
+                Zeile += 1
+                Eingabe = InputBox(.ParameterNames(i), All_Labels(28, Language), "")
+                For Each Teil As String In Eingabe.Split(";"c)
+                    If Integer.TryParse(Teil.Trim, k) AndAlso k > 0 AndAlso k <= .maxtotzeit Then .Totzeit(Zeile, k) = 1
+                Next
+            Next
+            .SetTotzeiten()
+        End With
+        ShowAnalyseResults()
+    End Sub
+
+    Public Sub DatenVerlauf(ByVal Parameter As Integer)
+        If DVFormCounter < 1 Then DVForm = New DatenVerlaufForm
+        ShowChild(DVForm)
+    End Sub
+
+    ''' <summary>
+    ''' Opens the cross-correlation window on the given page (0 correlations, 2 optimal inputs).
+    ''' </summary>
+    Public Sub CrossCorrelations(ByVal Seite As Integer)
+        If CCFormCounter < 1 Then CCForm = New CrossCorrelationsForm
+        CCForm.CrossCorrelationsAusgabe()
+        CCForm.TabControl1.SelectedIndex = Seite
+        ShowChild(CCForm)
+    End Sub
+
+    Public Sub ParameterGlaetten()
+        If PGFormCounter < 1 Then PGForm = New ParameterGlaettenForm
+        ShowChild(PGForm)
+    End Sub
+
+    Public Sub PatFileReduzieren()
+        If PRFormCounter < 1 Then PRForm = New PatFilesReduzierenForm
+        ShowChild(PRForm)
+    End Sub
+
+    Public Sub PatFilesVerketten()
+        If PFVFormCounter < 1 Then PFVForm = New PatFilesVerkettenForm
+        ShowChild(PFVForm)
+    End Sub
+
+    ''' <summary>
+    ''' Trains the net. Without multithreading LernenF runs nnrun.exe; with it LernenF only
+    ''' prepares and the training manager trains. Afterwards the learn/test results are computed
+    ''' and, outside an input optimisation run, shown.
+    ''' </summary>
+    Public Sub StartLernen()
+        If Not Netz1.LernenF() Then
+            MsgBox(Netz1.NNErrorMessage)
+            Exit Sub
+        End If
+        If Netz1.MultiThreading Then TrainingManager()
+        Netz1.CalcLernTestSetF()
+        Freigeben(3)
+        If Not InpOptRun Then ProgLernTestSet()
+    End Sub
+
+    ''' <summary>
+    ''' The training manager trains, saves and writes its protocol inside its constructor.
+    ''' </summary>
+    Public Sub TrainingManager()
+        TrainManForm = New TrainingManagerForm
+    End Sub
+
+    Public Sub ProgLernTestSet()
+        If Not Netz1.NetzGeladen Then
+            MsgBox(All_Labels(173, Language))
+            Exit Sub
+        End If
+        If Not Netz1.CalcLernTestSetF() Then
+            MsgBox(Netz1.NNErrorMessage)
+            Exit Sub
+        End If
+        If TrainingResultsFormCounter < 1 Then TRForm = New TrainingResultsForm
+        TRForm.TrainingResultsAusgabe()
+        TRForm.LernsetResultsAusgabe()
+        TRForm.TestsetResultsAusgabe()
+        ShowChild(TRForm)
+    End Sub
+
+    ''' <summary>
+    ''' An empty name shows the validation window that is already open.
+    ''' </summary>
+    Public Sub ProgValidationset(ByVal FileName As String)
+        If ValiFormCounter < 1 Then
+            If FileName = "" Then Exit Sub
+            ValiForm = New ValidationForm(FileName)
+        End If
+        ShowChild(ValiForm)
+    End Sub
+
+    ''' <summary>
+    ''' Lists the records whose prediction error exceeds the factor in the outlier window
+    ''' (its default, 2, until the user recalculates there).
+    ''' </summary>
+    Public Sub Ausreisser()
+        If Not Netz1.NetzGeladen Then
+            MsgBox(All_Labels(173, Language))
+            Exit Sub
+        End If
+        Dim AForm As New AusreisserForm
+        If Not Netz1.CalcAusreisserListeF(CSng(AForm.TextBox1.Text)) Then
+            MsgBox(Netz1.NNErrorMessage)
+            AForm.Dispose()
+            Exit Sub
+        End If
+        AForm.AusreisserAusgabe()
+        ShowChild(AForm)
+    End Sub
+
+    Public Sub Einflussanalyse()
+        If Not Einfluesse() Then Exit Sub
+        If EFluAnaFormCounter < 1 Then EFluAnaForm = New EinflussAnalyseForm
+        ShowChild(EFluAnaForm)
+    End Sub
+
+    Public Sub Einflussplot()
+        If Not Einfluesse() Then Exit Sub
+        If EFluFormCounter < 1 Then EFluForm = New EinflussPlotForm
+        ShowChild(EFluForm)
+    End Sub
+
+    ''' <summary>
+    ''' Computes the influences of the inputs on the outputs (influ.exe); False with the
+    ''' program's message when there is no net or the computation fails.
+    ''' </summary>
+    Private Function Einfluesse() As Boolean
+        If Not Netz1.NetzGeladen Then
+            MsgBox(All_Labels(173, Language))
+            Return False
+        End If
+        If Not Netz1.CalcInfluencesF() Then
+            MsgBox(Netz1.NNErrorMessage)
+            Return False
+        End If
+        Return True
+    End Function
+
+    Public Sub InputOptimieren()
+        If InpOptFormCounter < 1 Then InpOptForm = New InputOptimizationForm
+        ShowChild(InpOptForm)
+    End Sub
+
+    Public Sub Mischpult()
+        If Not NetzDa() Then Exit Sub
+        If MPultFormCounter < 1 Then MPForm = New MischPultForm
+        ShowChild(MPForm)
+    End Sub
+
+    Public Sub Optimierung()
+        If Not NetzDa() Then Exit Sub
+        If OptiFormCounter < 1 Then OptiForm = New OptimierungForm
+        ShowChild(OptiForm)
+    End Sub
+
+    Public Sub Versuchsplanung()
+        If Not NetzDa() Then Exit Sub
+        If VPFormCounter < 1 Then VPForm = New VersuchsPlanungForm
+        ShowChild(VPForm)
+    End Sub
+
+    ''' <summary>
+    ''' An empty name shows the DynaSim window that is already open.
+    ''' </summary>
+    Public Sub DynaSim(ByVal FileName As String)
+        If DSFormCounter < 1 Then DSForm = New DynaSimForm
+        If FileName <> "" Then DSForm.Text = FileName
+        ShowChild(DSForm)
+    End Sub
+
+    Public Sub ShowOptions()
+        If Options1Counter < 1 Then Options1 = New OptionsForm
+        ShowChild(Options1)
+    End Sub
+
+    ''' <summary>
+    ''' Writes a batch file (.cob, one token a line) that repeats the current model: open the
+    ''' data, identifiers, outputs, passive parameters, training with the current settings and
+    ''' the documentation, in the commands BatchModeExecution reads.
+    ''' </summary>
+    Public Sub CreateBatchFile()
+        Dim sd As New SaveFileDialog
+        Dim i As Integer
+        sd.FileName = Netz1.path & "\" & Netz1.applicationname & ".cob"
+        sd.Filter = "NN-Tool Batch (*.cob)|*.cob"
+        If sd.ShowDialog(mdi) <> DialogResult.OK Then Exit Sub
+        Dim w As New IO.StreamWriter(sd.FileName)
+        With Netz1
+            w.WriteLine("!path") : w.WriteLine(.path)
+            w.WriteLine("!application") : w.WriteLine(.applicationname)
+            w.WriteLine("!datenfile_oeffnen") : w.WriteLine(.applicationname)
+            For Each Befehl As String In {"!kennungen", "!ausgaenge", "!passive"}
+                Dim Liste As New List(Of Integer)
+                For i = 1 To .NNParamsges
+                    If Befehl = "!kennungen" And .NNEA(i) = "K" Then Liste.Add(i)
+                    If Befehl = "!ausgaenge" And .NNEA(i) = "A" And .NNAP(i) = "A" Then Liste.Add(i)
+                    If Befehl = "!passive" And .NNEA(i) <> "K" And .NNAP(i) = "P" Then Liste.Add(i)
+                Next
+                If Liste.Count > 0 Or Befehl = "!ausgaenge" Then
+                    w.WriteLine(Befehl)
+                    If Liste.Count > 0 Then
+                        w.WriteLine("{")
+                        For Each p As Integer In Liste
+                            w.WriteLine(p)
+                        Next
+                        w.WriteLine("}")
+                    End If
+                End If
+            Next
+            w.WriteLine("!lernen automatisch") : w.WriteLine("{")
+            w.WriteLine("mininnere") : w.WriteLine(.MinInnerNodes)
+            w.WriteLine("maxinnere") : w.WriteLine(.MaxInnerNodes)
+            w.WriteLine("minlern") : w.WriteLine(.MinLernSteps)
+            w.WriteLine("maxlern") : w.WriteLine(.MaxLernSteps)
+            w.WriteLine("steplern") : w.WriteLine(.LernStepSize)
+            w.WriteLine("testsetanteil") : w.WriteLine(.TestSetShare)
+            w.WriteLine("multithreading") : w.WriteLine(.MultiThreading)
+            w.WriteLine("}")
+            w.WriteLine("!auto_doku")
+            w.WriteLine("!programm_ende")
+        End With
+        w.Close()
+    End Sub
+
+    Public Sub BatchMode()
+        Netz1.BatchModeExecution(CobFile)
+        If Netz1.NetzGeladen Then Freigeben(3)
+    End Sub
+
+    Private Function NetzDa() As Boolean
+        If Netz1.NetzGeladen Then Return True
+        MsgBox(All_Labels(173, Language))
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Shows a job window as a child of the main window, as the menu handlers do.
+    ''' </summary>
+    Private Sub ShowChild(ByVal Child As Form)
+        With Child
+            .MdiParent = mdi
+            .Icon = mdi.Icon
+            .Show()
+            .BringToFront()
+        End With
+    End Sub
+
+End Class
