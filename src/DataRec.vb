@@ -126,7 +126,7 @@ Partial Public Class DataRec
             i = 1
             Do While i > 0
                 j = i
-                i = InStr(i + 1, filen, "\")
+                i = InStr(i + 1, filen.Replace("/", "\"), "\")
                 'i=1 if "\" at the beginning if i=o no char "\"
             Loop
             i = filen.LastIndexOf("."c) - j
@@ -141,7 +141,7 @@ Partial Public Class DataRec
     End Function
 
     ''' <summary>
-    ''' Returns everything before the last "\". Example: "C:\data\run1.csv" gives "C:\data", and a
+    ''' Returns everything before the last "\" or "/". Example: "C:\data\run1.csv" gives "C:\data", and a
     ''' name without "\" gives "".
     ''' </summary>
     Public Shared Function pathfile(filen As String) As String
@@ -150,7 +150,7 @@ Partial Public Class DataRec
         i = 1
         Do While i > 0
             j = i
-            i = InStr(i + 1, filen, "\")
+            i = InStr(i + 1, filen.Replace("/", "\"), "\")
             'i=1 if "\" at the beginning if i=o no char "\"
         Loop
         pathfile = Left(filen, j - 1)

@@ -440,8 +440,8 @@ Partial Public Class MDIParent1
     ''' the German CHM file.
     ''' </summary>
     Sub SetHelpFile()
-        helpfilename = "ManuOnlineGerman.chm"
-        If Language = 4 Then helpfilename = "ManuOnlineEnglish.html"
+        helpfilename = IO.Path.Combine(model1.installverz, "ManuOnlineGerman.chm")
+        If Language = 4 Then helpfilename = IO.Path.Combine(model1.installverz, "ManuOnlineEnglish.html")
         HelpProvider1.HelpNamespace = helpfilename
     End Sub
 

@@ -593,7 +593,7 @@ Module MainModule
 
     End Sub
     ''' <summary>
-    ''' Returns everything before the last backslash, for example "C:\data\x.pat" gives "C:\data". A
+    ''' Returns everything before the last backslash or slash, for example "C:\data\x.pat" gives "C:\data". A
     ''' name without a backslash gives "".
     ''' </summary>
     Public Function PathFile(ByVal filen As String) As String
@@ -601,12 +601,12 @@ Module MainModule
         index5 = 1
         Do While index5 > 0
             index4 = index5
-            index5 = InStr(index5 + 1, filen, "\")
+            index5 = InStr(index5 + 1, filen.Replace("/", "\"), "\")
         Loop
         PathFile = Microsoft.VisualBasic.Left(filen, index4 - 1)
     End Function
     ''' <summary>
-    ''' Returns the name between the last backslash and the last dot, for example "C:\data\run1.dsc"
+    ''' Returns the name between the last backslash (or slash) and the last dot, for example "C:\data\run1.dsc"
     ''' gives "run1". It gives "" when no dot follows the last backslash.
     ''' </summary>
     Public Function AppFile(ByVal filen As String) As String
@@ -617,7 +617,7 @@ Module MainModule
 
             Do While index5 > 0
                 index4 = index5
-                index5 = InStr(index5 + 1, filen, "\")
+                index5 = InStr(index5 + 1, filen.Replace("/", "\"), "\")
             Loop
             index6 = filen.LastIndexOf("."c) - index4
             AppFile = ""

@@ -9,7 +9,7 @@ Public Class ModelCreator
     ''' The folder of the executable, where the data files, the examples and the outside
     ''' programs lie. Set here, because ReadDefaults reads it before anything else runs.
     ''' </summary>
-    Public installverz As String = IO.Path.GetDirectoryName(GetType(ModelCreator).Assembly.Location)
+    Public installverz As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c)
     Public PatFile As String = ""
     Public DscFile As String = ""
     Public CobFile As String = ""

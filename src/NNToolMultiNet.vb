@@ -1282,7 +1282,7 @@ AnalErr:
         If MultiNetLoaded = False Then MsgBox(All_Labels(3705, Language))
     End Sub
     ''' <summary>
-    ''' Returns the text before the last backslash, e.g. C:\a\b.mna gives C:\a; without a backslash
+    ''' Returns the text before the last backslash or slash, e.g. C:\a\b.mna gives C:\a; without a backslash
     ''' the result is empty.
     ''' </summary>
     Private Function pathfile(ByRef filen As String) As String
@@ -1291,13 +1291,13 @@ AnalErr:
         instring = 1
         Do While instring > 0
             x = instring
-            instring = InStr(instring + 1, filen, "\")
+            instring = InStr(instring + 1, filen.Replace("/", "\"), "\")
         Loop
         pathfile = Left$(filen, x - 1)
     End Function
 
     ''' <summary>
-    ''' Returns the text between the last backslash and the next dot, e.g. C:\a\b.mna gives b; with
+    ''' Returns the text between the last backslash (or slash) and the next dot, e.g. C:\a\b.mna gives b; with
     ''' no dot after it the result is empty.
     ''' </summary>
     Private Function appfile(ByRef filen As String) As String
@@ -1306,7 +1306,7 @@ AnalErr:
         instring = 1
         Do While instring > 0
             x = instring
-            instring = InStr(instring + 1, filen, "\")
+            instring = InStr(instring + 1, filen.Replace("/", "\"), "\")
         Loop
         Dim len As Integer
         len = InStr(x + 1, filen, ".") - (x) - 1
@@ -1316,7 +1316,7 @@ AnalErr:
     End Function
 
     ''' <summary>
-    ''' Returns the name with extension after the last backslash, e.g. C:\a\b.csv gives b.csv.
+    ''' Returns the name with extension after the last backslash or slash, e.g. C:\a\b.csv gives b.csv.
     ''' </summary>
     Private Function AppFileExtension(ByRef filen As String) As String
         Dim instring As Integer
@@ -1324,7 +1324,7 @@ AnalErr:
         instring = 1
         Do While instring > 0
             x = instring
-            instring = InStr(instring + 1, filen, "\")
+            instring = InStr(instring + 1, filen.Replace("/", "\"), "\")
         Loop
         Dim extlen As Integer
         extlen = Len(filen) - x

@@ -322,12 +322,12 @@ Partial Public Class NNToolNet
 
     Public Shared Function pathfile(ByVal filen As String) As String
         Dim i, j, h As Integer        ' Returns the pathname from a filename
-        ' Returns the text before the last backslash, without it: "C:\data\run.pat" gives
+        ' Returns the text before the last backslash or slash, without it: "C:\data\run.pat" gives
         ' "C:\data". With no backslash the result is "".
         h = 1
         While h > 0
             i = h
-            h = InStr(h + 1, filen, "\", CompareMethod.Binary)
+            h = InStr(h + 1, filen.Replace("/", "\"), "\", CompareMethod.Binary)
         End While
         pathfile = Left(filen, i - 1)
         Return pathfile
@@ -354,7 +354,7 @@ Partial Public Class NNToolNet
             h = 1
             While h > 0
                 i = h
-                h = InStr(h + 1, filen, "\", CompareMethod.Binary)
+                h = InStr(h + 1, filen.Replace("/", "\"), "\", CompareMethod.Binary)
             End While
             ' LastIndexOf is zero-based while i is a one-based InStr position, so k - i is exactly
             ' the length of the name between the last backslash and the last dot. For

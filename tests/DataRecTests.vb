@@ -11,7 +11,7 @@ Public Class DataRecTests
     Private Function WritePatFile() As String
         Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
         ' The progress windows take their titles from the label table.
-        If All_Labels Is Nothing Then ReDim All_Labels(5000, 5)
+        ReadLabels()
         Dim Folder As String = Path.Combine(Path.GetTempPath(), "nntool_datarec_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Folder)
         Dim r As New Random(7)

@@ -1,6 +1,9 @@
 Imports System.Globalization
 Imports System.Threading
 
+' The tests share the program's global state in MainModule.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class MainModuleTests
 
     Public Sub New()
