@@ -737,13 +737,95 @@ Partial Public Class CrossCorrelationsForm
     Private Sub CrossCorrelationsForm_GotFocus(sender As Object, e As EventArgs) Handles MyBase.GotFocus
         ClearGrids()
     End Sub
-    ' The plot routines below are filled by the data issue.
+    ''' <summary>
+    ''' The two parameters of the current DGV1 cell (column on X, row on Y) over the records in
+    ''' which both hold a number, with their correlation and regression line.
+    ''' </summary>
     Private Sub ScatterPlot()
+        Dim i, j, Satz, n As Integer
+        Dim x(), y() As Double
+        Dim a0, a1 As Double
+        Dim Records As New List(Of Integer)
+        If DGV1.CurrentCell Is Nothing Then Exit Sub
+        i = DGV1.CurrentCell.RowIndex + 1
+        j = DGV1.CurrentCell.ColumnIndex + 1
+        With model1.Netz1
+            For Satz = 1 To .NNDatages
+                If IsNumeric(.DataValue(Satz, j)) And IsNumeric(.DataValue(Satz, i)) Then Records.Add(Satz)
+            Next
+            If Records.Count < 2 Then Exit Sub
+            ReDim x(Records.Count), y(Records.Count)
+            Dim SPlot As New ScatterPlotForm
+            SPlot.PointsCount = Records.Count
+            For n = 1 To Records.Count
+                x(n) = CDbl(.DataValue(Records(n - 1), j))
+                y(n) = CDbl(.DataValue(Records(n - 1), i))
+                SPlot(n) = CSng(x(n))
+                SPlot.YValues(n) = CSng(y(n))
+                SPlot.DataSetIndex(n) = Records(n - 1)
+            Next
+            NNToolNet.ausgleichsgerade(Records.Count, x, y, a0, a1)
+            SPlot.A0Coeff = CSng(a0)
+            SPlot.A1Coeff = CSng(a1)
+            SPlot.RCoeff = CSng(R(i, j))
+            SPlot.SquarePlot = False
+            SPlot.XAxisString = .ParameterNames(j)
+            SPlot.YAxisString = .ParameterNames(i)
+            SPlot.Parametername = .ParameterNames(i) & " / " & .ParameterNames(j)
+            SPlot.Text = SPlot.Parametername
+            ShowPlot(SPlot)
+        End With
     End Sub
 
+    ''' <summary>
+    ''' The correlations (in %) of the selected parameter with all parameters, in the order of
+    ''' DGV3 (largest magnitude first): line 1 signed, line 2 the magnitude.
+    ''' </summary>
     Private Sub CorrelationPlot()
+        Dim i As Integer
+        Dim VPlot As New VerlaufsPlotForm
+        With model1.Netz1
+            VPlot.PointsCount = .NNParamsges
+            VPlot.LinesCount = 2
+            VPlot.LineNames(1) = "R (%)"
+            VPlot.LineNames(2) = "|R| (%)"
+            For i = 1 To .NNParamsges
+                VPlot(1, i) = CSng(100 * R(SortPointer(i), SelectedParameter))
+                VPlot(2, i) = Math.Abs(VPlot(1, i))
+                VPlot.DataSetIndex(i) = SortPointer(i)
+            Next
+            VPlot.Parametername = All_Labels(2544, Language) & " " & .ParameterNames(SelectedParameter)
+            VPlot.Text = VPlot.Parametername
+        End With
+        ShowPlot(VPlot)
     End Sub
 
+    ''' <summary>
+    ''' The rating of the inputs as DGV4 lists it: line 1 the correlation with the outputs, line 2
+    ''' the correlation with the better rated inputs, in the order of DGV4.
+    ''' </summary>
     Private Sub OptInputPlot()
+        Dim i As Integer
+        If SortPointer2 Is Nothing Then Exit Sub
+        Dim VPlot As New VerlaufsPlotForm
+        VPlot.PointsCount = model1.Netz1.InputCount
+        VPlot.LinesCount = 2
+        VPlot.LineNames(1) = DGV4.Columns(1).Name
+        VPlot.LineNames(2) = DGV4.Columns(2).Name
+        For i = 1 To model1.Netz1.InputCount
+            VPlot(1, i) = CSng(OutCorr(SortPointer2(i)))
+            VPlot(2, i) = CSng(InpCorr(SortPointer2(i)))
+            VPlot.DataSetIndex(i) = SortPointer2(i)
+        Next
+        VPlot.Parametername = TabPage3.Text
+        VPlot.Text = TabPage3.Text
+        ShowPlot(VPlot)
+    End Sub
+
+    Private Sub ShowPlot(ByVal Plot As Form)
+        If TypeOf Plot Is VerlaufsPlotForm Then CType(Plot, VerlaufsPlotForm).RCoeff = DatenVerlaufForm.Korrelation(Plot)
+        Plot.MdiParent = mdi
+        Plot.Icon = mdi.Icon
+        Plot.Show()
     End Sub
 End Class

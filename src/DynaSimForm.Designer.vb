@@ -5,6 +5,8 @@ Partial Class DynaSimForm
     'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        'Mono disposes a closed MDI child twice; the counter in the Disposed handler counts once.
+        If IsDisposed Then Return
         If disposing AndAlso components IsNot Nothing Then
             components.Dispose()
         End If

@@ -79,9 +79,7 @@ Public Class ModelCreator
                 .ToolStripStatusLabel.Text = Netz1.path & "\" & Netz1.applicationname
                 .ToolStripStatusLabel1.Text = Netz1.NNDatages & If(Language = 4, " records, ", " Datensätze, ") &
                     Netz1.NNParamsges & " Parameter"
-                .ToolStripStatusLabel2.Text = ""
-                If Stufe >= 2 Then .ToolStripStatusLabel2.Text = If(Language = 4, "analysed", "analysiert")
-                If Stufe >= 3 Then .ToolStripStatusLabel2.Text = If(Language = 4, "net ready", "Netz bereit")
+                If Stufe < 2 Then .ToolStripStatusLabel2.Text = ""
             End If
         End With
     End Sub
@@ -157,6 +155,7 @@ Public Class ModelCreator
         If Analyseformcounter < 1 Then Analyseform1 = New AnalyseForm
         Analyseform1.DatenAnalyseAusgabe()
         Analyseform1.IOAusgabe()
+        Analyseform1.LernParameterAusgabe()
         ShowChild(Analyseform1)
     End Sub
 
@@ -169,33 +168,28 @@ Public Class ModelCreator
     End Sub
 
     ''' <summary>
-    ''' Asks for the dead-time steps of the active parameters (e.g. "1;2") and expands the data
-    ''' with the shifted copies. Analyse is not run again, as it would undo the expansion.
+    ''' The dead-time steps are entered in the last column of the analysis window's parameter
+    ''' page and set by its button.
     ''' </summary>
     Public Sub TotZeitenSetzen()
-        Dim i, k, Zeile As Integer
-        Dim Eingabe As String
-        With Netz1
-            For i = 1 To .NNParamsges
-                If .NNAP(i) = "A" Then Zeile += 1
-            Next
-            .TotZeitArrayInitialize(Zeile)
-            Zeile = 0
-            For i = 1 To .NNParamsges
-                If .NNAP(i) <> "A" Then Continue For
-                Zeile += 1
-                Eingabe = InputBox(.ParameterNames(i), All_Labels(28, Language), "")
-                For Each Teil As String In Eingabe.Split(";"c)
-                    If Integer.TryParse(Teil.Trim, k) AndAlso k > 0 AndAlso k <= .maxtotzeit Then .Totzeit(Zeile, k) = 1
-                Next
-            Next
-            .SetTotzeiten()
-        End With
         ShowAnalyseResults()
+        With Analyseform1
+            .TabControl1.SelectedIndex = 0
+            For Each Row As DataGridViewRow In .DataGridView1.Rows
+                If Not Row.Cells(12).ReadOnly Then
+                    .DataGridView1.CurrentCell = Row.Cells(12)
+                    Exit For
+                End If
+            Next
+        End With
     End Sub
 
+    ''' <summary>
+    ''' A parameter number above 0 is chosen as the first line.
+    ''' </summary>
     Public Sub DatenVerlauf(ByVal Parameter As Integer)
         If DVFormCounter < 1 Then DVForm = New DatenVerlaufForm
+        If Parameter > 0 Then DVForm.ComboBox1.SelectedIndex = Parameter - 1
         ShowChild(DVForm)
     End Sub
 

@@ -522,6 +522,7 @@ Partial Public Class NNToolNet
 ' message.
 FehlerBehandlung:
         errmes = All_Labels(3802, Language)
+        FileClose(10)
     End Sub
 
     ''' <summary>

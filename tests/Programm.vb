@@ -1,0 +1,78 @@
+Imports System.IO
+
+''' <summary>
+''' Brings the program up as Sub main does (labels, main window) without its modal loop, gives
+''' each test its own copy of the example data, and answers the program's message boxes.
+''' </summary>
+Module Programm
+
+    Public Sub Starten()
+        Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
+        ReadLabels()
+        Language = MultiLanguage.deutsch
+        If Not mdi.Visible Then mdi.Show()
+        For Each Child As Form In mdi.MdiChildren
+            If Not Child.IsDisposed Then Child.Close()
+        Next
+        Application.DoEvents()
+        model1.AbBlenden()
+    End Sub
+
+    ''' <summary>
+    ''' The example data in a new folder; the program's paths are split at "\" or "/".
+    ''' </summary>
+    Public Function Beispiel() As String
+        Dim Folder As String = Path.Combine(Path.GetTempPath(), "nntool_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Folder)
+        File.Copy(Path.Combine(model1.installverz, "NN-Tool", "Beispiel.pat"), Path.Combine(Folder, "Beispiel.pat"))
+        Return Path.Combine(Folder, "Beispiel.pat")
+    End Function
+
+    ''' <summary>
+    ''' Opens the data file as File › Open does, marks the identifier column Nr and analyses.
+    ''' </summary>
+    Public Sub BeispielAnalysiert()
+        model1.PatFile = Beispiel()
+        model1.LoadPatfile()
+        model1.Netz1.Kennung(1)
+        model1.Analyse()
+    End Sub
+
+    ''' <summary>
+    ''' Runs the action and closes every message box it shows; returns their texts.
+    ''' </summary>
+    Public Function Meldungen(ByVal Aktion As Action) As List(Of String)
+        Dim Texte As New List(Of String)
+        Dim Uhr As New Timer With {.Interval = 300}
+        AddHandler Uhr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                     If f.GetType().Name.Contains("MessageBox") Then
+                                         ' Mono draws the message itself, so its text stands in a field of the form.
+                                         Texte.Add(String.Join(" ", f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                                             Where(Function(fi) fi.FieldType Is GetType(String)).Select(Function(fi) CStr(fi.GetValue(f)))))
+                                         f.Close()
+                                     End If
+                                 Next
+                             End Sub
+        Uhr.Start()
+        Try
+            Aktion()
+        Finally
+            Uhr.Stop()
+        End Try
+        Return Texte
+    End Function
+
+    ''' <summary>
+    ''' A user's click; Mono's PerformClick of a radio button raises no Click event.
+    ''' </summary>
+    Public Sub Klicken(ByVal Steuerelement As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(Steuerelement, {EventArgs.Empty})
+    End Sub
+
+    Public Function Kind(Of T As Form)() As T
+        Return mdi.MdiChildren.OfType(Of T).Last()
+    End Function
+
+End Module
