@@ -25,243 +25,7 @@ Partial Module ExcelCommunicationModule
             ' dropped at the end.
             myExcel.visible = True
 
-            Zeile = 1
-
-            ' Arbeitsblatt zur Liste hinzufügen, die mit dem Workbook erzeugt wird
-            XLSht.application.Sheets.Add()
-
-            tempstring = All_Labels(505, Language)
-            With XLSht.application.activesheet
-                ' Excel rejects sheet names over 31 characters or already in the workbook; that
-                ' error jumps to the outer handler and leaves a partly filled workbook open.
-                .name = tempstring
-                .Range("A1:Z1").Font.Bold = True
-                .Range("A1:Z1").Font.Size = 14
-
-                .cells(Zeile, 1).value = All_Labels(2213, Language)
-                Zeile += 1
-                .cells(Zeile, 1).value = All_Labels(2214, Language)
-                .cells(Zeile, 2).value = model1.path
-                Zeile += 1
-
-                .cells(Zeile, 1).value = All_Labels(2215, Language)
-                .cells(Zeile, 2).value = model1.applicationname
-                Zeile += 1
-
-                .cells(Zeile, 1).value = All_Labels(2216, Language)
-                .cells(Zeile, 2).value = model1.Netz1.NNDatages
-
-                Zeile += 1
-
-                .cells(Zeile, 1).value = All_Labels(2217, Language)
-                .cells(Zeile, 2).value = model1.Netz1.NNParamsges
-                Zeile += 1
-
-                .cells(Zeile, 1).value = All_Labels(2218, Language)
-                .cells(Zeile, 2).value = model1.Netz1.InputCount
-                Zeile += 1
-
-                .cells(Zeile, 1).value = All_Labels(2219, Language)
-                .cells(Zeile, 2).value = model1.Netz1.OutputCount
-                Zeile += 1
-
-                .cells(Zeile, 1).value = All_Labels(2220, Language)
-                ' The remaining count is total parameters minus outputs minus inputs, e.g. 12 - 2
-                ' - 7 = 3.
-                .cells(Zeile, 2).value = model1.Netz1.NNParamsges - model1.Netz1.OutputCount - model1.Netz1.InputCount
-                Zeile += 1
-
-                'Tabelle mit Params
-                Zeile += 3
-                .cells(Zeile, 1).value = "---"
-                ' Autofit over all cells, then reselect A1 so the sheet opens at its top-left
-                ' corner; the same closing block ends every sheet.
-                .cells.Select()
-                XLSht.application.selection.Columns.AutoFit()
-                .cells(1, 1).Activate()
-                .cells(1, 1).select()
-            End With
-
-            ' Arbeitsblatt zur Liste hinzufügen, die mit dem Workbook erzeugt wird
-            XLSht.application.Sheets.Add()
-
-            tempstring = All_Labels(2199, Language)
-            With XLSht.application.activesheet
-                .name = tempstring
-                .cells(1, 1).value = tempstring
-                .cells(2, 1).value = All_Labels(506, Language)
-                .cells(2, 2).value = All_Labels(507, Language)
-                .cells(2, 3).value = "Min"
-                .cells(2, 4).value = "Max"
-                .cells(2, 5).value = All_Labels(508, Language)
-                .cells(2, 6).value = All_Labels(509, Language)
-                .cells(2, 7).value = "Median"
-                .cells(2, 8).value = All_Labels(510, Language)
-                .cells(2, 9).value = "Transform."
-                .cells(2, 10).value = All_Labels(511, Language)
-                .cells(2, 11).value = "A/P"
-
-                ' Two rows are bold here because the column headings sit in row 2, under the
-                ' title.
-                .Range("A1:Z2").Font.Bold = True
-                .Range("A1:Z2").Font.Size = 14
-
-                For i = 1 To model1.Netz1.NNParamsges
-                    Zeile = i + 2
-                    ' The leading apostrophe makes Excel store the number as text.
-                    .Cells(Zeile, 1).Value = "' " & i
-
-                    .Cells(Zeile, 2).Value = model1.Netz1.ParameterNames(i)
-
-                    If model1.Netz1.NNEA(i) = "E" And model1.Netz1.NNAP(i) = "A" Then
-                        .Cells(Zeile, 2).interior.colorindex = 8
-                    End If
-                    If model1.Netz1.NNEA(i) = "A" And model1.Netz1.NNAP(i) = "A" Then
-                        .Cells(Zeile, 2).interior.colorindex = 43
-                    End If
-
-                    If model1.Netz1.NNClnum(i) = 0 Then
-
-                        .Cells(Zeile, 3).Value = ""
-                        ' A minimum of 1E+30 or more leaves the cell empty; the maximum below uses
-                        ' -1E+30 the same way.
-                        If CSng(model1.Netz1.NNMin(i)) < 1.0E+30 Then
-                            .Cells(Zeile, 3).Value = XFormat(model1.Netz1.NNMin(i), 4)
-                        End If
-
-
-                        ' Type "K" overwrites the minimum written above and clears columns 4 to 7
-                        ' in the loop below, so these steps must stay after the numeric writes.
-                        If model1.Netz1.NNEA(i) = "K" Then
-                            .Cells(Zeile, 3).Value = All_Labels(734, Language)
-                        End If
-
-                        .Cells(Zeile, 4).Value = ""
-                        If CSng(model1.Netz1.NNMax(i)) > -1.0E+30 Then
-                            .Cells(Zeile, 4).Value = XFormat(model1.Netz1.NNMax(i), 4)
-                        End If
-
-                        .Cells(Zeile, 5).Value = XFormat(model1.Netz1.NNMittel(i), 4)
-                        .Cells(Zeile, 6).Value = XFormat(model1.Netz1.NNStdabw(i), 4)
-                        .Cells(Zeile, 7).Value = XFormat(model1.Netz1.NNMedian(i), 4)
-
-                        For j = 4 To 7
-                            If model1.Netz1.NNEA(i) = "K" Then
-                                .Cells(Zeile, j).Value = ""
-                            End If
-                        Next j
-
-                    Else
-                        ' For class parameters columns 3 to 6 hold the class count, the name of
-                        ' the class at ClassMaxIndex and its count instead of statistics.
-                        .Cells(Zeile, 3).Value = "Class"
-                        .Cells(Zeile, 3).interior.colorindex = 3
-                        .Cells(Zeile, 4).Value = CStr(model1.Netz1.NNClnum(i))
-                        .Cells(Zeile, 5).Value = model1.Netz1.ClassNames(model1.Netz1.ClassMaxIndex(i))
-                        .Cells(Zeile, 6).Value = CStr(model1.Netz1.ClassCount(model1.Netz1.ClassMaxIndex(i)))
-                    End If
-                    .Cells(Zeile, 8).Value = model1.Netz1.NNAnzahl(i)
-                    .Cells(Zeile, 9).Value = model1.Netz1.TrafoType(i)
-
-                    ' Every transform other than "Lin" is highlighted.
-                    If model1.Netz1.TrafoType(i) <> "Lin" Then .Cells(Zeile, 9).interior.colorindex = 36
-
-                    .Cells(Zeile, 10).Value = model1.Netz1.NNIO(i)
-                    .Cells(Zeile, 11).Value = model1.Netz1.NNAP(i)
-
-                Next i
-
-                .cells.Select()
-                XLSht.application.selection.Columns.AutoFit()
-                .cells(1, 1).Activate()
-                .cells(1, 1).select()
-
-            End With
-
-
-            ' Arbeitsblatt zur Liste hinzufügen, die mit dem Workbook erzeugt wird
-            Zeile = 1
-            XLSht.application.Sheets.Add()
-
-            tempstring = All_Labels(2248, Language)
-            With XLSht.application.activesheet
-                .name = tempstring
-                .Range("A1:Z1").Font.Bold = True
-                .Range("A1:Z1").Font.Size = 14
-                .cells(Zeile, 1).value = All_Labels(2248, Language)
-                Zeile += 2
-                .cells(Zeile, 1).value = All_Labels(2249, Language)
-                .cells(Zeile, 2).value = model1.Netz1.MinInnerNodes
-                Zeile += 1
-                .cells(Zeile, 1).value = All_Labels(2250, Language)
-                .cells(Zeile, 2).value = model1.Netz1.MaxInnerNodes
-                Zeile += 2
-                .cells(Zeile, 1).value = All_Labels(2251, Language)
-                .cells(Zeile, 2).value = model1.Netz1.MinLernSteps
-                Zeile += 1
-                .cells(Zeile, 1).value = All_Labels(2252, Language)
-                .cells(Zeile, 2).value = model1.Netz1.MaxLernSteps
-                Zeile += 1
-                .cells(Zeile, 1).value = All_Labels(2253, Language)
-                .cells(Zeile, 2).value = model1.Netz1.LernStepSize
-                Zeile += 2
-                .cells(Zeile, 1).value = All_Labels(2254, Language)
-                .cells(Zeile, 2).value = model1.Netz1.TestSetShare
-
-                ' In mode 3 the cross-validation fold count replaces the test-set share in the
-                ' same cell.
-                If model1.Netz1.TestSetMode = 3 Then
-                    .cells(Zeile, 2).value = model1.Netz1.NNCrossvalNfach
-                End If
-
-                Zeile += 2
-                .cells(Zeile, 1).value = All_Labels(2255, Language)
-                ' A mode outside 0 to 3, or a cross-validation mode outside 0 to 3, leaves column
-                ' 2 empty.
-                Select Case model1.Netz1.TestSetMode
-                    Case 0 : .cells(Zeile, 2).value = All_Labels(2256, Language)
-                    Case 1 : .cells(Zeile, 2).value = All_Labels(2257, Language)
-                    Case 2 : .cells(Zeile, 2).value = All_Labels(2258, Language)
-                    Case 3
-                        Select Case model1.Netz1.NNCrossvalMode
-                            Case 0 : .cells(Zeile, 2).value = All_Labels(2259, Language)
-                            Case 1
-                                .cells(Zeile, 2).value = All_Labels(2260, Language)
-                                .cells(Zeile, 3).value = All_Labels(2261, Language)
-                                .cells(Zeile, 4).value = model1.Netz1.NNCrossvalAnteil
-                            Case 2 : .cells(Zeile, 2).value = All_Labels(2262, Language)
-                            Case 3 : .cells(Zeile, 2).value = All_Labels(2263, Language)
-                        End Select
-                End Select
-                Zeile += 2
-                .cells(Zeile, 1).value = All_Labels(2264, Language)
-                .cells(Zeile, 2).value = model1.Netz1.ErrNodeW
-                Zeile += 1
-
-                .cells(Zeile, 1).value = All_Labels(2265, Language)
-                ' Every mode other than 1 is written as "Standard".
-                Select Case model1.Netz1.InitialWeightsMode
-                    Case 1 : .cells(Zeile, 2).value = All_Labels(2266, Language)
-                    Case Else : .cells(Zeile, 2).value = "Standard"
-                End Select
-
-                Zeile += 1
-                .cells(Zeile, 1).value = "Multithreading"
-                If model1.Netz1.MultiThreading = True Then
-                    .cells(Zeile, 2).value = All_Labels(440, Language)
-                Else
-                    .cells(Zeile, 2).value = All_Labels(439, Language)
-                End If
-                'Input Optimization
-                Zeile += 3
-                .cells(Zeile, 1).value = "---"
-
-                .cells.Select()
-                XLSht.application.selection.Columns.AutoFit()
-                .cells(1, 1).Activate()
-                .cells(1, 1).select()
-
-            End With
+            DokuModell(XLSht)
 
 
             ' Arbeitsblatt zur Liste hinzufügen, die mit dem Workbook erzeugt wird
@@ -556,6 +320,253 @@ Partial Module ExcelCommunicationModule
         End Try
 
     End Sub
+    ''' <summary>
+    ''' The first three documentation sheets, shared by InpOptRunDoku and AutoDoku: overview,
+    ''' parameter statistics and training settings, each added before the active sheet.
+    ''' </summary>
+    Private Sub DokuModell(ByVal XLSht As Object)
+        Dim i, j, Zeile As Integer
+        Dim tempstring As String
+
+        Zeile = 1
+
+        ' Arbeitsblatt zur Liste hinzufügen, die mit dem Workbook erzeugt wird
+        XLSht.application.Sheets.Add()
+
+        tempstring = All_Labels(505, Language)
+        With XLSht.application.activesheet
+            ' Excel rejects sheet names over 31 characters or already in the workbook; that
+            ' error jumps to the outer handler and leaves a partly filled workbook open.
+            .name = tempstring
+            .Range("A1:Z1").Font.Bold = True
+            .Range("A1:Z1").Font.Size = 14
+
+            .cells(Zeile, 1).value = All_Labels(2213, Language)
+            Zeile += 1
+            .cells(Zeile, 1).value = All_Labels(2214, Language)
+            .cells(Zeile, 2).value = model1.path
+            Zeile += 1
+
+            .cells(Zeile, 1).value = All_Labels(2215, Language)
+            .cells(Zeile, 2).value = model1.applicationname
+            Zeile += 1
+
+            .cells(Zeile, 1).value = All_Labels(2216, Language)
+            .cells(Zeile, 2).value = model1.Netz1.NNDatages
+
+            Zeile += 1
+
+            .cells(Zeile, 1).value = All_Labels(2217, Language)
+            .cells(Zeile, 2).value = model1.Netz1.NNParamsges
+            Zeile += 1
+
+            .cells(Zeile, 1).value = All_Labels(2218, Language)
+            .cells(Zeile, 2).value = model1.Netz1.InputCount
+            Zeile += 1
+
+            .cells(Zeile, 1).value = All_Labels(2219, Language)
+            .cells(Zeile, 2).value = model1.Netz1.OutputCount
+            Zeile += 1
+
+            .cells(Zeile, 1).value = All_Labels(2220, Language)
+            ' The remaining count is total parameters minus outputs minus inputs, e.g. 12 - 2
+            ' - 7 = 3.
+            .cells(Zeile, 2).value = model1.Netz1.NNParamsges - model1.Netz1.OutputCount - model1.Netz1.InputCount
+            Zeile += 1
+
+            'Tabelle mit Params
+            Zeile += 3
+            .cells(Zeile, 1).value = "---"
+            ' Autofit over all cells, then reselect A1 so the sheet opens at its top-left
+            ' corner; the same closing block ends every sheet.
+            .cells.Select()
+            XLSht.application.selection.Columns.AutoFit()
+            .cells(1, 1).Activate()
+            .cells(1, 1).select()
+        End With
+
+        ' Arbeitsblatt zur Liste hinzufügen, die mit dem Workbook erzeugt wird
+        XLSht.application.Sheets.Add()
+
+        tempstring = All_Labels(2199, Language)
+        With XLSht.application.activesheet
+            .name = tempstring
+            .cells(1, 1).value = tempstring
+            .cells(2, 1).value = All_Labels(506, Language)
+            .cells(2, 2).value = All_Labels(507, Language)
+            .cells(2, 3).value = "Min"
+            .cells(2, 4).value = "Max"
+            .cells(2, 5).value = All_Labels(508, Language)
+            .cells(2, 6).value = All_Labels(509, Language)
+            .cells(2, 7).value = "Median"
+            .cells(2, 8).value = All_Labels(510, Language)
+            .cells(2, 9).value = "Transform."
+            .cells(2, 10).value = All_Labels(511, Language)
+            .cells(2, 11).value = "A/P"
+
+            ' Two rows are bold here because the column headings sit in row 2, under the
+            ' title.
+            .Range("A1:Z2").Font.Bold = True
+            .Range("A1:Z2").Font.Size = 14
+
+            For i = 1 To model1.Netz1.NNParamsges
+                Zeile = i + 2
+                ' The leading apostrophe makes Excel store the number as text.
+                .Cells(Zeile, 1).Value = "' " & i
+
+                .Cells(Zeile, 2).Value = model1.Netz1.ParameterNames(i)
+
+                If model1.Netz1.NNEA(i) = "E" And model1.Netz1.NNAP(i) = "A" Then
+                    .Cells(Zeile, 2).interior.colorindex = 8
+                End If
+                If model1.Netz1.NNEA(i) = "A" And model1.Netz1.NNAP(i) = "A" Then
+                    .Cells(Zeile, 2).interior.colorindex = 43
+                End If
+
+                If model1.Netz1.NNClnum(i) = 0 Then
+
+                    .Cells(Zeile, 3).Value = ""
+                    ' A minimum of 1E+30 or more leaves the cell empty; the maximum below uses
+                    ' -1E+30 the same way.
+                    If CSng(model1.Netz1.NNMin(i)) < 1.0E+30 Then
+                        .Cells(Zeile, 3).Value = XFormat(model1.Netz1.NNMin(i), 4)
+                    End If
+
+
+                    ' Type "K" overwrites the minimum written above and clears columns 4 to 7
+                    ' in the loop below, so these steps must stay after the numeric writes.
+                    If model1.Netz1.NNEA(i) = "K" Then
+                        .Cells(Zeile, 3).Value = All_Labels(734, Language)
+                    End If
+
+                    .Cells(Zeile, 4).Value = ""
+                    If CSng(model1.Netz1.NNMax(i)) > -1.0E+30 Then
+                        .Cells(Zeile, 4).Value = XFormat(model1.Netz1.NNMax(i), 4)
+                    End If
+
+                    .Cells(Zeile, 5).Value = XFormat(model1.Netz1.NNMittel(i), 4)
+                    .Cells(Zeile, 6).Value = XFormat(model1.Netz1.NNStdabw(i), 4)
+                    .Cells(Zeile, 7).Value = XFormat(model1.Netz1.NNMedian(i), 4)
+
+                    For j = 4 To 7
+                        If model1.Netz1.NNEA(i) = "K" Then
+                            .Cells(Zeile, j).Value = ""
+                        End If
+                    Next j
+
+                Else
+                    ' For class parameters columns 3 to 6 hold the class count, the name of
+                    ' the class at ClassMaxIndex and its count instead of statistics.
+                    .Cells(Zeile, 3).Value = "Class"
+                    .Cells(Zeile, 3).interior.colorindex = 3
+                    .Cells(Zeile, 4).Value = CStr(model1.Netz1.NNClnum(i))
+                    .Cells(Zeile, 5).Value = model1.Netz1.ClassNames(model1.Netz1.ClassMaxIndex(i))
+                    .Cells(Zeile, 6).Value = CStr(model1.Netz1.ClassCount(model1.Netz1.ClassMaxIndex(i)))
+                End If
+                .Cells(Zeile, 8).Value = model1.Netz1.NNAnzahl(i)
+                .Cells(Zeile, 9).Value = model1.Netz1.TrafoType(i)
+
+                ' Every transform other than "Lin" is highlighted.
+                If model1.Netz1.TrafoType(i) <> "Lin" Then .Cells(Zeile, 9).interior.colorindex = 36
+
+                .Cells(Zeile, 10).Value = model1.Netz1.NNIO(i)
+                .Cells(Zeile, 11).Value = model1.Netz1.NNAP(i)
+
+            Next i
+
+            .cells.Select()
+            XLSht.application.selection.Columns.AutoFit()
+            .cells(1, 1).Activate()
+            .cells(1, 1).select()
+
+        End With
+
+
+        ' Arbeitsblatt zur Liste hinzufügen, die mit dem Workbook erzeugt wird
+        Zeile = 1
+        XLSht.application.Sheets.Add()
+
+        tempstring = All_Labels(2248, Language)
+        With XLSht.application.activesheet
+            .name = tempstring
+            .Range("A1:Z1").Font.Bold = True
+            .Range("A1:Z1").Font.Size = 14
+            .cells(Zeile, 1).value = All_Labels(2248, Language)
+            Zeile += 2
+            .cells(Zeile, 1).value = All_Labels(2249, Language)
+            .cells(Zeile, 2).value = model1.Netz1.MinInnerNodes
+            Zeile += 1
+            .cells(Zeile, 1).value = All_Labels(2250, Language)
+            .cells(Zeile, 2).value = model1.Netz1.MaxInnerNodes
+            Zeile += 2
+            .cells(Zeile, 1).value = All_Labels(2251, Language)
+            .cells(Zeile, 2).value = model1.Netz1.MinLernSteps
+            Zeile += 1
+            .cells(Zeile, 1).value = All_Labels(2252, Language)
+            .cells(Zeile, 2).value = model1.Netz1.MaxLernSteps
+            Zeile += 1
+            .cells(Zeile, 1).value = All_Labels(2253, Language)
+            .cells(Zeile, 2).value = model1.Netz1.LernStepSize
+            Zeile += 2
+            .cells(Zeile, 1).value = All_Labels(2254, Language)
+            .cells(Zeile, 2).value = model1.Netz1.TestSetShare
+
+            ' In mode 3 the cross-validation fold count replaces the test-set share in the
+            ' same cell.
+            If model1.Netz1.TestSetMode = 3 Then
+                .cells(Zeile, 2).value = model1.Netz1.NNCrossvalNfach
+            End If
+
+            Zeile += 2
+            .cells(Zeile, 1).value = All_Labels(2255, Language)
+            ' A mode outside 0 to 3, or a cross-validation mode outside 0 to 3, leaves column
+            ' 2 empty.
+            Select Case model1.Netz1.TestSetMode
+                Case 0 : .cells(Zeile, 2).value = All_Labels(2256, Language)
+                Case 1 : .cells(Zeile, 2).value = All_Labels(2257, Language)
+                Case 2 : .cells(Zeile, 2).value = All_Labels(2258, Language)
+                Case 3
+                    Select Case model1.Netz1.NNCrossvalMode
+                        Case 0 : .cells(Zeile, 2).value = All_Labels(2259, Language)
+                        Case 1
+                            .cells(Zeile, 2).value = All_Labels(2260, Language)
+                            .cells(Zeile, 3).value = All_Labels(2261, Language)
+                            .cells(Zeile, 4).value = model1.Netz1.NNCrossvalAnteil
+                        Case 2 : .cells(Zeile, 2).value = All_Labels(2262, Language)
+                        Case 3 : .cells(Zeile, 2).value = All_Labels(2263, Language)
+                    End Select
+            End Select
+            Zeile += 2
+            .cells(Zeile, 1).value = All_Labels(2264, Language)
+            .cells(Zeile, 2).value = model1.Netz1.ErrNodeW
+            Zeile += 1
+
+            .cells(Zeile, 1).value = All_Labels(2265, Language)
+            ' Every mode other than 1 is written as "Standard".
+            Select Case model1.Netz1.InitialWeightsMode
+                Case 1 : .cells(Zeile, 2).value = All_Labels(2266, Language)
+                Case Else : .cells(Zeile, 2).value = "Standard"
+            End Select
+
+            Zeile += 1
+            .cells(Zeile, 1).value = "Multithreading"
+            If model1.Netz1.MultiThreading = True Then
+                .cells(Zeile, 2).value = All_Labels(440, Language)
+            Else
+                .cells(Zeile, 2).value = All_Labels(439, Language)
+            End If
+            'Input Optimization
+            Zeile += 3
+            .cells(Zeile, 1).value = "---"
+
+            .cells.Select()
+            XLSht.application.selection.Columns.AutoFit()
+            .cells(1, 1).Activate()
+            .cells(1, 1).select()
+
+        End With
+    End Sub
+
 #End Region
 
 

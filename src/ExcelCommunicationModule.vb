@@ -199,16 +199,115 @@ Partial Module ExcelCommunicationModule
     End Sub
 
     ''' <summary>
-    ''' The validation set into a workbook, as TestSetToExcel writes the test set. Filled by the
-    ''' Excel issue.
+    ''' The validation set into a workbook, in the layout TestSetToExcel gives the test set:
+    ''' measured and predicted value of each output side by side.
     ''' </summary>
     Public Sub ValiSetToExcel(ByVal ValiSetCount() As Integer, ByVal ValiSetResults(,) As String)
+        Try
+            Dim i, j, Zeilen, Spalten As Integer
+            With model1.Netz1
+                For i = 1 To .OutputCount
+                    If ValiSetCount(i) > Zeilen Then Zeilen = ValiSetCount(i)
+                Next i
+                Spalten = 2 * .OutputCount - 1
+                Dim DataField(Zeilen, Spalten) As Object
+                For i = 1 To .OutputCount
+                    DataField(0, 2 * i - 2) = .OutputNames(i) + All_Labels(501, Language)
+                    DataField(0, 2 * i - 1) = .OutputNames(i) + All_Labels(502, Language)
+                    For j = 1 To ValiSetCount(i)
+                        DataField(j, 2 * i - 2) = ValiSetResults(j, 2 * i - 1)
+                        DataField(j, 2 * i - 1) = ValiSetResults(j, 2 * i)
+                        If .OutputClNum(i) = 0 Then
+                            DataField(j, 2 * i - 2) = CDbl(DataField(j, 2 * i - 2))
+                            DataField(j, 2 * i - 1) = CDbl(DataField(j, 2 * i - 1))
+                        End If
+                    Next j
+                Next i
+                ObjectArrayToExcel(DataField, Zeilen, Spalten, "Validationset")
+            End With
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     ''' <summary>
-    ''' The automatic documentation of the current model in a workbook. Filled by the Excel issue.
+    ''' The automatic documentation of the current model, built like InpOptRunDoku: overview,
+    ''' parameter statistics, training settings, the input/output assignment and the learn and
+    ''' test results, saved beside the application's files as &lt;name&gt;_AutoDoku.xlsx.
     ''' </summary>
     Public Sub AutoDoku()
+        Dim myExcel, XLSht As Object
+        Dim i, j As Integer
+        Dim Zeichen, Datei As String
+        Try
+            myExcel = CreateObject("excel.application")
+            myExcel.workbooks.add
+            XLSht = myExcel.activesheet
+            myExcel.visible = True
+            DokuModell(XLSht)
+
+            XLSht.application.Sheets.Add()
+            With XLSht.application.activesheet
+                .name = All_Labels(932, Language)
+                .cells(1, 1).value = All_Labels(932, Language)
+                .Range("A1:Z1").Font.Bold = True
+                .Range("A1:Z1").Font.Size = 14
+                For j = 1 To model1.Netz1.InputCount
+                    .cells(3, j + 1).value = model1.Netz1.InputNames(j)
+                Next j
+                For i = 1 To model1.Netz1.OutputCount
+                    .cells(i + 3, 1).value = model1.Netz1.OutputNames(i)
+                    For j = 1 To model1.Netz1.InputCount
+                        ' X, - and M with the colours of the input optimisation sheets.
+                        Select Case model1.Netz1.NNIOZuordnung(i, j)
+                            Case 0 : Zeichen = "-" : .Cells(i + 3, j + 1).interior.colorindex = 46
+                            Case 2 : Zeichen = "M" : .Cells(i + 3, j + 1).interior.colorindex = 36
+                            Case Else : Zeichen = "X" : .Cells(i + 3, j + 1).interior.colorindex = 43
+                        End Select
+                        .cells(i + 3, j + 1).value = Zeichen
+                    Next j
+                Next i
+                .cells.Select()
+                XLSht.application.selection.Columns.AutoFit()
+                .cells(1, 1).Activate()
+            End With
+
+            If model1.Netz1.NetzGeladen AndAlso model1.Netz1.CalcLernTestSetF() Then
+                XLSht.application.Sheets.Add()
+                With XLSht.application.activesheet
+                    .name = All_Labels(929, Language)
+                    .cells(1, 1).value = All_Labels(929, Language)
+                    .cells(2, 2).value = All_Labels(504, Language)
+                    .cells(2, 6).value = All_Labels(503, Language)
+                    .Range("A1:Z2").Font.Bold = True
+                    .Range("A1:Z2").Font.Size = 14
+                    Dim Kopf() As String = {All_Labels(936, Language), All_Labels(920, Language), All_Labels(916, Language),
+                        All_Labels(917, Language), All_Labels(941, Language)}
+                    For j = 0 To 8
+                        .cells(3, j + 1).value = Kopf(If(j = 0, 0, (j - 1) Mod 4 + 1))
+                    Next j
+                    For i = 1 To model1.Netz1.OutputCount
+                        With model1.Netz1
+                            Dim Werte() As Object = {.OutputNames(i), .LernSetCounts(i), XFormat(.LernSetCorrelation(i), 4),
+                                XFormat(.LernSetRelativeError(i), 4), XFormat(.LernSetAbsoluteError(i), 4), .TestSetCounts(i),
+                                XFormat(.TestSetCorrelation(i), 4), XFormat(.TestSetRelativeError(i), 4), XFormat(.TestSetAbsoluteError(i), 4)}
+                            For j = 0 To 8
+                                XLSht.application.activesheet.cells(i + 3, j + 1).value = Werte(j)
+                            Next j
+                        End With
+                    Next i
+                    .cells.Select()
+                    XLSht.application.selection.Columns.AutoFit()
+                    .cells(1, 1).Activate()
+                End With
+            End If
+
+            Datei = model1.path & "\" & model1.applicationname & "_AutoDoku.xls"
+            If Val(myExcel.version) > 11 Then Datei = Datei & "x"
+            XLSht.application.activeworkbook.saveas(Datei)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
 End Module

@@ -9,6 +9,8 @@ Module Programm
     Public Sub Starten()
         Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
         ReadLabels()
+        GetType(ModelCreator).Assembly.GetType("NNTool_2024.MainModule").
+            GetMethod("ReadDefaults", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, Nothing)
         Language = MultiLanguage.deutsch
         If Not mdi.Visible Then mdi.Show()
         For Each Child As Form In mdi.MdiChildren
@@ -37,6 +39,48 @@ Module Programm
         model1.Netz1.Kennung(1)
         model1.Analyse()
     End Sub
+
+    ''' <summary>
+    ''' Trains the example as the main window does: outputs Festigkeit and Energie, multithreaded.
+    ''' </summary>
+    Public Sub BeispielTrainiert()
+        BeispielAnalysiert()
+        Analyseform1.DataGridView1.Rows(6).Selected = True
+        Analyseform1.DataGridView1.Rows(7).Selected = True
+        Analyseform1.Button2.PerformClick()
+        model1.Netz1.MultiThreading = True
+        model1.StartLernen()
+    End Sub
+
+    ''' <summary>
+    ''' A new folder for the workbooks the Excel stand-in shows.
+    ''' </summary>
+    Public Function ExcelOrdner() As String
+        Dim Folder As String = Path.Combine(Path.GetTempPath(), "nntool_excel_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Folder)
+        Environment.SetEnvironmentVariable("NNTOOL_EXCEL_DIR", Folder)
+        Return Folder
+    End Function
+
+    ''' <summary>
+    ''' The last workbook shown in the folder, once the stand-in has written it.
+    ''' </summary>
+    Public Function Mappe(ByVal Ordner As String) As ClosedXML.Excel.XLWorkbook
+        Dim Ende As Date = Now.AddSeconds(10)
+        Do
+            Threading.Thread.Sleep(700)
+            Dim Dateien() As String = Directory.GetFiles(Ordner, "*.xlsx")
+            If Dateien.Length > 0 Then
+                Try
+                    Dim Kopie As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xlsx")
+                    File.Copy(Dateien.OrderBy(Function(d) File.GetLastWriteTimeUtc(d)).Last(), Kopie, True)
+                    Return New ClosedXML.Excel.XLWorkbook(Kopie)
+                Catch ex As Exception When Now < Ende
+                End Try
+            End If
+        Loop While Now < Ende
+        Throw New FileNotFoundException(Ordner)
+    End Function
 
     ''' <summary>
     ''' Runs the action and closes every message box it shows; returns their texts.
