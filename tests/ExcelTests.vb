@@ -122,4 +122,21 @@ Public Class ExcelTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TheValidationSetGoesIntoAWorkbookLikeTheTestSet()
+        BeispielTrainiert()
+        Dim Vali As String = Path.ChangeExtension(model1.PatFile, "vali")
+        File.Copy(model1.PatFile, Vali)
+        ' The menu entry stops at the licence check; this is the code behind it.
+        model1.ProgValidationset(Vali)
+        ValiForm.Button3.PerformClick()
+        Using Buch = Mappe(Ordner)
+            With Buch.Worksheet("Validationset")
+                Assert.Equal("Energie" & All_Labels(502, Language), .Cell(1, 4).GetString())
+                Assert.Equal(275.6, .Cell(2, 1).GetDouble(), 3)
+                Assert.Equal(300, .RowsUsed().Count() - 1)
+            End With
+        End Using
+    End Sub
+
 End Class
