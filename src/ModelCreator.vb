@@ -224,11 +224,12 @@ Public Class ModelCreator
     ''' and, outside an input optimisation run, shown.
     ''' </summary>
     Public Sub StartLernen()
+        Dim Mehrfach As Boolean = Netz1.MultiThreading
         If Not Netz1.LernenF() Then
             MsgBox(Netz1.NNErrorMessage)
             Exit Sub
         End If
-        If Netz1.MultiThreading Then TrainingManager()
+        If Mehrfach Then TrainingManager()
         Netz1.CalcLernTestSetF()
         Freigeben(3)
         If Not InpOptRun Then ProgLernTestSet()

@@ -14,7 +14,7 @@ Partial Public Class NNToolNet
         ' Any runtime error from here on ends in label 172 and CorrectExe = False, including
         ' errors raised while the external trainer runs.
         On Error GoTo fehler
-        installverz = pathfile(Application.ExecutablePath)
+        installverz = model1.installverz
 
         Bias = 1 : automatik = 1
         ' n takes maxinnere before the checks below, and Dimension_Global_FieldsS later sizes v, w

@@ -11,7 +11,7 @@ Partial Public Class NNToolNet
         If EinflussAnalyseSetpoint Then
             ablauf = 1
         End If
-        installverz = pathfile(System.Windows.Forms.Application.ExecutablePath)
+        installverz = model1.installverz
         ' Without loaded net definitions nothing is written or started; callers see
         ' CorrectExe=False and the message in errmes.
         If Not NetzGeladen Then

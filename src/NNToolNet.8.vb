@@ -225,7 +225,7 @@ Partial Public Class NNToolNet
         End If
 
 
-        installverz = pathfile(Application.ExecutablePath)
+        installverz = model1.installverz
         errmes = installverz & "\errorin.dat"
         FileOpen(10, errmes, OpenMode.Output)
         PrintLine(10, path & "\" & applicationname & ".wgt")
@@ -260,7 +260,7 @@ Partial Public Class NNToolNet
         If istep > 10 Then istep = 10
         If istep < 5 Then istep = 5
 
-        installverz = pathfile(Application.ExecutablePath)
+        installverz = model1.installverz
         errmes = installverz & "\distrin.dat"
         FileOpen(10, errmes, OpenMode.Output)
         PrintLine(10, path & "\" & applicationname & ".wgt")

@@ -316,7 +316,12 @@ Public Class TrainingResultsForm
         progpath = "notepad.exe"
         ' Both the program and the file name are quoted so paths containing spaces still reach
         ' notepad as single arguments.
-        Shell(Chr(34) & progpath & Chr(34) & " " & Chr(34) & name & Chr(34), vbMaximizedFocus)
+        Try
+            Shell(Chr(34) & progpath & Chr(34) & " " & Chr(34) & name & Chr(34), vbMaximizedFocus)
+        Catch
+            ' Without notepad (as under Mono) the protocol is shown in a message.
+            MsgBox(IO.File.ReadAllText(name), MsgBoxStyle.OkOnly, name)
+        End Try
 
     End Sub
 
@@ -356,22 +361,121 @@ Public Class TrainingResultsForm
 
         End With
     End Sub
-    ' The plot routines below are filled by the training issue.
     Private Sub ScatterPlotTestSet()
+        ErgebnisPlot(True, 0)
     End Sub
 
     Private Sub ScatterPlotLernSet()
+        ErgebnisPlot(False, 0)
     End Sub
 
     Private Sub VerlaufsPlotTestSet()
+        ErgebnisPlot(True, 1)
     End Sub
 
     Private Sub VerlaufsPlotLernSet()
+        ErgebnisPlot(False, 1)
     End Sub
 
     Private Sub HistogrammTestSet()
+        ErgebnisPlot(True, 2)
     End Sub
 
     Private Sub HistogrammLernSet()
+        ErgebnisPlot(False, 2)
     End Sub
+
+    ''' <summary>
+    ''' Plots the output of the selected row of the test set (DataGridView3) or the learning set
+    ''' (DataGridView2): Art 0 measured against predicted, 1 both over the records, 2 the
+    ''' histogram of the prediction error. A class output shows its confusion matrix instead.
+    ''' </summary>
+    Private Sub ErgebnisPlot(ByVal TestSet As Boolean, ByVal Art As Integer)
+        Dim k, c, Anzahl As Integer
+        Dim Ergebnis(,) As String
+        Dim Zeiger(,) As Integer
+        Dim Gitter As DataGridView = If(TestSet, DataGridView3, DataGridView2)
+        Dim j As Integer = 1
+        If Gitter.SelectedRows.Count > 0 Then j = Gitter.SelectedRows(0).Index + 1
+        Dim Plot As Form
+        With model1.Netz1
+            If TestSet Then
+                Ergebnis = .TestSetResults : Zeiger = .TestSetPointer : Anzahl = .TestSetCounts(j)
+            Else
+                Ergebnis = .LernSetResults : Zeiger = .LernSetPointer : Anzahl = .LernSetCounts(j)
+            End If
+            If Anzahl < 1 Then Exit Sub
+
+            If .OutputClNum(j) > 0 Then
+                ' Rows are the measured class, columns the predicted one.
+                Dim CMForm As New ConfusionMatrixForm(.OutputClNum(j))
+                For c = 1 To .OutputClNum(j)
+                    CMForm.ClassNames(c) = .OutputClNames(j, c)
+                Next
+                Dim Matrix(.OutputClNum(j), .OutputClNum(j)) As Integer
+                For k = 1 To Anzahl
+                    Dim Gem As Integer = KlassenNr(j, Ergebnis(k, 2 * j - 1)), Prog As Integer = KlassenNr(j, Ergebnis(k, 2 * j))
+                    If Gem > 0 And Prog > 0 Then Matrix(Gem, Prog) += 1
+                Next
+                For c = 1 To .OutputClNum(j)
+                    For k = 1 To .OutputClNum(j)
+                        CMForm.CfMatrix(c, k) = Matrix(c, k)
+                    Next
+                Next
+                CMForm.Parametername = .OutputNames(j)
+                Plot = CMForm
+            ElseIf Art = 0 Then
+                Dim SPlot As New ScatterPlotForm
+                SPlot.PointsCount = Anzahl
+                For k = 1 To Anzahl
+                    SPlot(k) = CSng(Ergebnis(k, 2 * j - 1))
+                    SPlot.YValues(k) = CSng(Ergebnis(k, 2 * j))
+                    SPlot.DataSetIndex(k) = Zeiger(k, j)
+                Next
+                SPlot.A0Coeff = CSng(If(TestSet, .TestSetACoefficient(j), .LernSetACoefficient(j)))
+                SPlot.A1Coeff = CSng(If(TestSet, .TestSetBCoefficient(j), .LernSetBCoefficient(j)))
+                SPlot.RCoeff = CSng(If(TestSet, .TestSetCorrelation(j), .LernSetCorrelation(j)))
+                SPlot.Parametername = .OutputNames(j)
+                Plot = SPlot
+            ElseIf Art = 1 Then
+                Dim VPlot As New VerlaufsPlotForm
+                VPlot.PointsCount = Anzahl
+                VPlot.LinesCount = 2
+                VPlot.LineNames(1) = .OutputNames(j) & All_Labels(501, Language)
+                VPlot.LineNames(2) = .OutputNames(j) & All_Labels(502, Language)
+                For k = 1 To Anzahl
+                    VPlot(1, k) = CSng(Ergebnis(k, 2 * j - 1))
+                    VPlot(2, k) = CSng(Ergebnis(k, 2 * j))
+                    VPlot.DataSetIndex(k) = Zeiger(k, j)
+                Next
+                VPlot.RCoeff = CSng(If(TestSet, .TestSetCorrelation(j), .LernSetCorrelation(j)))
+                VPlot.Parametername = .OutputNames(j)
+                Plot = VPlot
+            Else
+                Dim HForm As New HistoGrammForm
+                HForm.NumericalData = True
+                HForm.DataCount = Anzahl
+                For k = 1 To Anzahl
+                    HForm(k) = CStr(CDbl(Ergebnis(k, 2 * j)) - CDbl(Ergebnis(k, 2 * j - 1)))
+                Next
+                HForm.Parametername = .OutputNames(j)
+                Plot = HForm
+            End If
+            Plot.Text = Gitter.Parent.Text & ": " & .OutputNames(j)
+        End With
+        Plot.MdiParent = mdi
+        Plot.Icon = mdi.Icon
+        Plot.Show()
+        If TypeOf Plot Is HistoGrammForm Then CType(Plot, HistoGrammForm).Ausgabe(0)
+    End Sub
+
+    ''' <summary>
+    ''' The 1-based class number of a class name of output j, 0 when it is none of them.
+    ''' </summary>
+    Private Function KlassenNr(ByVal j As Integer, ByVal Name As String) As Integer
+        For c As Integer = 1 To model1.Netz1.OutputClNum(j)
+            If model1.Netz1.OutputClNames(j, c) = Name Then Return c
+        Next
+        Return 0
+    End Function
 End Class
