@@ -811,6 +811,8 @@ TestStart:
                     Application.DoEvents()
                     Thread.Sleep(1000)
                 Loop Until WorkFinished = True
+                ' The monitor goes with its thread, as a window does on Windows.
+                MonitorForm1.Close()
                 mdi.ToolStripStatusLabel3.BackColor = Color.Empty
                 Exit Sub
             End If
@@ -921,6 +923,7 @@ TestStart:
                     Application.DoEvents()
                     Thread.Sleep(1000)
                 Loop Until WorkFinished = True
+                MonitorForm1.Close()
                 mdi.ToolStripStatusLabel3.BackColor = Color.Empty
 
             End If
