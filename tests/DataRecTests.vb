@@ -58,4 +58,15 @@ Public Class DataRecTests
         Assert.InRange(CDbl(DR.OutPut(2)), 8.8, 9.2)
     End Sub
 
+    <Fact>
+    Public Sub TheReconciliationNetIsTrainedByTheTrainingManager()
+        Starten()
+        Dim DR As New DataRec()
+        DR.NN_MultiThreading = True
+        Assert.True(DR.CreateDataRecDirect(WritePatFile(), 60), DR.ErrorMessage)
+        Assert.True(model1.Netz1.NetzGeladen)
+        Assert.Equal(3, model1.Netz1.OutputCount)
+        Assert.True(File.Exists(Path.Combine(model1.path, model1.applicationname & ".pro")))
+    End Sub
+
 End Class
