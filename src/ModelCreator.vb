@@ -120,6 +120,7 @@ Public Class ModelCreator
             Exit Sub
         End If
         NewLastApplication(DscFile)
+        Netz1.CalcLernTestSetF()
         Freigeben(3)
     End Sub
 
@@ -279,6 +280,7 @@ Public Class ModelCreator
             Exit Sub
         End If
         Dim AForm As New AusreisserForm
+        Netz1.CalcLernTestSetF()
         If Not Netz1.CalcAusreisserListeF(CSng(AForm.TextBox1.Text)) Then
             MsgBox(Netz1.NNErrorMessage)
             AForm.Dispose()

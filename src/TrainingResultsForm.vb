@@ -387,25 +387,35 @@ Public Class TrainingResultsForm
 
     ''' <summary>
     ''' Plots the output of the selected row of the test set (DataGridView3) or the learning set
-    ''' (DataGridView2): Art 0 measured against predicted, 1 both over the records, 2 the
-    ''' histogram of the prediction error. A class output shows its confusion matrix instead.
+    ''' (DataGridView2).
     ''' </summary>
     Private Sub ErgebnisPlot(ByVal TestSet As Boolean, ByVal Art As Integer)
-        Dim k, c, Anzahl As Integer
-        Dim Ergebnis(,) As String
-        Dim Zeiger(,) As Integer
         Dim Gitter As DataGridView = If(TestSet, DataGridView3, DataGridView2)
         Dim j As Integer = 1
         If Gitter.SelectedRows.Count > 0 Then j = Gitter.SelectedRows(0).Index + 1
-        Dim Plot As Form
         With model1.Netz1
             If TestSet Then
-                Ergebnis = .TestSetResults : Zeiger = .TestSetPointer : Anzahl = .TestSetCounts(j)
+                ErgebnisPlot(Gitter.Parent.Text, j, Art, .TestSetResults, .TestSetPointer, .TestSetCounts(j),
+                    .TestSetACoefficient(j), .TestSetBCoefficient(j), .TestSetCorrelation(j))
             Else
-                Ergebnis = .LernSetResults : Zeiger = .LernSetPointer : Anzahl = .LernSetCounts(j)
+                ErgebnisPlot(Gitter.Parent.Text, j, Art, .LernSetResults, .LernSetPointer, .LernSetCounts(j),
+                    .LernSetACoefficient(j), .LernSetBCoefficient(j), .LernSetCorrelation(j))
             End If
-            If Anzahl < 1 Then Exit Sub
+        End With
+    End Sub
 
+    ''' <summary>
+    ''' Plots output j of a result list (column 2j-1 measured, 2j predicted, Zeiger the record
+    ''' numbers): Art 0 measured against predicted, 1 both over the records, 2 the histogram of
+    ''' the prediction error. A class output shows its confusion matrix instead.
+    ''' </summary>
+    Friend Shared Sub ErgebnisPlot(ByVal Titel As String, ByVal j As Integer, ByVal Art As Integer,
+            ByVal Ergebnis(,) As String, ByVal Zeiger(,) As Integer, ByVal Anzahl As Integer,
+            ByVal ACoeff As Double, ByVal BCoeff As Double, ByVal RCoeff As Double)
+        Dim k, c As Integer
+        Dim Plot As Form
+        If Anzahl < 1 Then Exit Sub
+        With model1.Netz1
             If .OutputClNum(j) > 0 Then
                 ' Rows are the measured class, columns the predicted one.
                 Dim CMForm As New ConfusionMatrixForm(.OutputClNum(j))
@@ -432,9 +442,9 @@ Public Class TrainingResultsForm
                     SPlot.YValues(k) = CSng(Ergebnis(k, 2 * j))
                     SPlot.DataSetIndex(k) = Zeiger(k, j)
                 Next
-                SPlot.A0Coeff = CSng(If(TestSet, .TestSetACoefficient(j), .LernSetACoefficient(j)))
-                SPlot.A1Coeff = CSng(If(TestSet, .TestSetBCoefficient(j), .LernSetBCoefficient(j)))
-                SPlot.RCoeff = CSng(If(TestSet, .TestSetCorrelation(j), .LernSetCorrelation(j)))
+                SPlot.A0Coeff = CSng(ACoeff)
+                SPlot.A1Coeff = CSng(BCoeff)
+                SPlot.RCoeff = CSng(RCoeff)
                 SPlot.Parametername = .OutputNames(j)
                 Plot = SPlot
             ElseIf Art = 1 Then
@@ -448,7 +458,7 @@ Public Class TrainingResultsForm
                     VPlot(2, k) = CSng(Ergebnis(k, 2 * j))
                     VPlot.DataSetIndex(k) = Zeiger(k, j)
                 Next
-                VPlot.RCoeff = CSng(If(TestSet, .TestSetCorrelation(j), .LernSetCorrelation(j)))
+                VPlot.RCoeff = CSng(RCoeff)
                 VPlot.Parametername = .OutputNames(j)
                 Plot = VPlot
             Else
@@ -461,7 +471,7 @@ Public Class TrainingResultsForm
                 HForm.Parametername = .OutputNames(j)
                 Plot = HForm
             End If
-            Plot.Text = Gitter.Parent.Text & ": " & .OutputNames(j)
+            Plot.Text = Titel & ": " & .OutputNames(j)
         End With
         Plot.MdiParent = mdi
         Plot.Icon = mdi.Icon
@@ -472,7 +482,7 @@ Public Class TrainingResultsForm
     ''' <summary>
     ''' The 1-based class number of a class name of output j, 0 when it is none of them.
     ''' </summary>
-    Private Function KlassenNr(ByVal j As Integer, ByVal Name As String) As Integer
+    Private Shared Function KlassenNr(ByVal j As Integer, ByVal Name As String) As Integer
         For c As Integer = 1 To model1.Netz1.OutputClNum(j)
             If model1.Netz1.OutputClNames(j, c) = Name Then Return c
         Next

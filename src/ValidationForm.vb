@@ -303,10 +303,22 @@ Partial Public Class ValidationForm
     End Sub
 
 
-    ' The plot routines below are filled by the nets issue.
     Private Sub ScatterPlotValiSet()
+        ValiSetPlot(0)
     End Sub
 
     Private Sub VerlaufsPlotValiSet()
+        ValiSetPlot(1)
+    End Sub
+
+    ''' <summary>
+    ''' Plots the output of the selected row the way the test-set plots do.
+    ''' </summary>
+    Private Sub ValiSetPlot(ByVal Art As Integer)
+        If Not ValiL Then Exit Sub
+        Dim j As Integer = 1
+        If DGV1.SelectedRows.Count > 0 Then j = DGV1.SelectedRows(0).Index + 1
+        TrainingResultsForm.ErgebnisPlot(All_Labels(891, Language), j, Art, ValiSetResults, ValiSetPointer,
+            ValiSetCount(j), ValiSetAKoeff(j), ValiSetBKoeff(j), ValiSetKorr(j))
     End Sub
 End Class
