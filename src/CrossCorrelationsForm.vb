@@ -6,7 +6,7 @@ Partial Public Class CrossCorrelationsForm
     ''' <summary>
     ''' R is a correlation matrix indexed from 1 by parameter number; index 0 is unused.
     ''' </summary>
-    Private R(,) As Double
+    Friend R(,) As Double
     Private SelectedParameter As Integer
 
     Private SortPointer() As Integer

@@ -293,6 +293,7 @@ Public Class ModelCreator
     Public Sub Einflussanalyse()
         If Not Einfluesse() Then Exit Sub
         If EFluAnaFormCounter < 1 Then EFluAnaForm = New EinflussAnalyseForm
+        EFluAnaForm.EinflussAusgabe()
         ShowChild(EFluAnaForm)
     End Sub
 
