@@ -117,8 +117,10 @@ Partial Public Class OptimierungForm
         GesamtKonzentration = 100
 
         FreieParamAusgabe()
+        RezGruppenAusgabe()
         UebersichtAusgabe()
         OptionenAusgabe()
+        TargetAusgabe()
 
     End Sub
 

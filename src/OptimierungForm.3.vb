@@ -97,7 +97,7 @@ Partial Public Class OptimierungForm
                 Exit Sub
             End If
 
-            ProgPath = NNToolNet.pathfile(Application.ExecutablePath)
+            ProgPath = model1.installverz
 
             WorkDir = GetWorkingDir()
             ' An empty working directory stops the run before any file is written.

@@ -1333,7 +1333,7 @@ Ulkrive:
     ''' True when the file cannot be created or written. Otherwise the file now holds only the
     ''' marker line.
     ''' </summary>
-    Private Function CheckBlocked(filename As String) As Boolean
+    Friend Shared Function CheckBlocked(filename As String) As Boolean
         Dim outfile As System.IO.StreamWriter
         Try
             outfile = New System.IO.StreamWriter(filename)

@@ -108,6 +108,28 @@ Module Programm
     End Function
 
     ''' <summary>
+    ''' Runs the action and answers the file dialog it shows with the given file.
+    ''' </summary>
+    Public Sub Dateiwahl(ByVal Datei As String, ByVal Aktion As Action)
+        Dim Uhr As New Timer With {.Interval = 300}
+        AddHandler Uhr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                     If f.GetType().Name = "DialogForm" Then
+                                         Uhr.Stop()
+                                         f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = Datei
+                                         f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save" Or b.Text = "Open").PerformClick()
+                                     End If
+                                 Next
+                             End Sub
+        Uhr.Start()
+        Try
+            Aktion()
+        Finally
+            Uhr.Stop()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' A user's click; Mono's PerformClick of a radio button raises no Click event.
     ''' </summary>
     Public Sub Klicken(ByVal Steuerelement As Control)

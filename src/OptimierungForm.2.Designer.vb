@@ -1,4 +1,0 @@
-Partial Class OptimierungForm
-    Inherits System.Windows.Forms.Form
-
-End Class
