@@ -462,6 +462,46 @@ Public Class MischPultForm
         DataGridView1.ClearSelection()
     End Sub
 
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        For i As Integer = 0 To DataGridView1.RowCount - 1
+            ' Class inputs take no recipe share.
+            If DataGridView1.SelectedRows.Contains(DataGridView1.Rows(i)) And model1.Netz1.InputClNum(i + 1) = 0 Then
+                RezepturStatus(i + 1) = 1
+            End If
+        Next
+        StatusAusgabe()
+        RezepturSumme()
+        DataGridView1.ClearSelection()
+    End Sub
+
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+        For i As Integer = 0 To DataGridView1.RowCount - 1
+            If DataGridView1.SelectedRows.Contains(DataGridView1.Rows(i)) And model1.Netz1.InputClNum(i + 1) = 0 Then
+                ' Only one input compensates; an earlier one becomes a recipe share again.
+                For k As Integer = 1 To model1.Netz1.InputCount
+                    If RezepturStatus(k) = 2 Then RezepturStatus(k) = 1
+                Next
+                RezepturStatus(i + 1) = 2
+                Exit For
+            End If
+        Next
+        StatusAusgabe()
+        RezepturSumme()
+        DataGridView1.ClearSelection()
+    End Sub
+
+    ''' <summary>
+    ''' The check sum of the recipe and compensation shares, shown in recipe mode only.
+    ''' </summary>
+    Private Sub RezepturSumme()
+        TextBox1.Visible = RezepturModus
+        Label2.Visible = RezepturModus
+        If Not RezepturModus Then Exit Sub
+        Dim Summe As Double = Enumerable.Range(1, model1.Netz1.InputCount).Where(Function(i) RezepturStatus(i) > 0).Sum(Function(i) CDbl(InpValue(i).Text))
+        TextBox1.Text = Sformat(Summe, 2)
+        TextBox1.BackColor = If(Summe < 99.8 Or Summe > 100.2, Color.Yellow, Color.White)
+    End Sub
+
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         TextBox4.Text = "0"
     End Sub

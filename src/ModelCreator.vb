@@ -347,7 +347,7 @@ Public Class ModelCreator
     ''' </summary>
     Public Sub DynaSim(ByVal FileName As String)
         If DSFormCounter < 1 Then DSForm = New DynaSimForm
-        If FileName <> "" Then DSForm.Text = FileName
+        If FileName <> "" Then DSForm.Simulieren(FileName)
         ShowChild(DSForm)
     End Sub
 

@@ -632,6 +632,25 @@ L0:
         ladefehlerwgt = 1
     End Sub
 
+    ''' <summary>
+    ''' Reads another data file with the columns of this net's data file in place of its data
+    ''' and shifts it by the net's dead times, for the dynamic simulation. The net is a copy
+    ''' loaded for this (NNLoadF), since its data and record count change.
+    ''' </summary>
+    Friend Function SimDatenLaden(ByVal Datei As String) As Boolean
+        Try
+            datages = System.IO.File.ReadAllLines(Datei).Skip(namenzeile).Count(Function(z) z.Trim() <> "")
+            PatFile = Datei
+            readpattern()
+            set_delay_data()
+            Return True
+        Catch
+            FileClose(10)
+            errmes = All_Labels(3804, Language) & " " & Datei
+            Return False
+        End Try
+    End Function
+
     Public Sub load_pat()
         On Error GoTo L0
         filename = path & "\" & applicationname & ".pat"

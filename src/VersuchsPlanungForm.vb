@@ -1040,6 +1040,96 @@ Partial Public Class VersuchsPlanungForm
 
     End Sub
 
+    ''' <summary>
+    ''' Writes the scan ranges, targets and costs to nnvplin.dat, runs the design-of-experiments
+    ''' engine (nnvpl.exe, install folder) on the working folder and shows the proposals it writes
+    ''' to nnvplout.dat (layouts: stubs/nnvpl/NNVpl.vb).
+    ''' </summary>
+    Private Sub Button15_Click(sender As Object, e As EventArgs) Handles Button15.Click
+        Dim i, j, N As Integer
+        Dim Zahl As Double
+        Dim Klasse As String = ""
+        Try
+            Kostenschalter = 0
+            If RadioButton1.Checked Then
+                If Not IsNumeric(TextBox20.Text) Or Not IsNumeric(TextBox21.Text) Then
+                    MsgBox(All_Labels(1942, Language))
+                    Exit Sub
+                End If
+                Kostenschalter = 1
+                KostenType = ListBox5.SelectedIndex - 1
+                SollKosten = CDbl(TextBox20.Text)
+                KostenFile = TextBox19.Text
+                KostenGewichtung = CDbl(TextBox21.Text)
+            End If
+            If Konsistenzcheck() > 0 Then Exit Sub
+            Dim WorkDir As String = GetWorkingDir()
+            If WorkDir = "" Then Exit Sub
+
+            FileOpen(10, WorkDir & "\nnvplin.dat", OpenMode.Output)
+            PrintLine(10, model1.path & "\" & model1.applicationname & ".wgt")
+            PrintLine(10, model1.path & "\" & model1.applicationname & ".dsc")
+            PrintLine(10, model1.Netz1.InputCount)
+            For i = 1 To model1.Netz1.InputCount
+                PrintLine(10, RezepturStatus(i))
+                PrintLine(10, SelectedClassIndex(i))
+                WriteLine(10, ScanInputMin(i))
+                WriteLine(10, ScanInputMax(i))
+                PrintLine(10, ScanInputSteps(i))
+            Next
+            PrintLine(10, TargetCount)
+            For i = 1 To TargetCount
+                PrintLine(10, TG(i).OutputIndex)
+                PrintLine(10, TG(i).Type)
+                WriteLine(10, TG(i).Value)
+                WriteLine(10, TG(i).Penalty)
+            Next
+            WriteLine(10, GesamtKonzentration)
+            PrintLine(10, VorschlaegeCount)
+            PrintLine(10, Kostenschalter)
+            If Kostenschalter > 0 Then
+                PrintLine(10, KostenFile)
+                PrintLine(10, KostenType)
+                WriteLine(10, SollKosten)
+                WriteLine(10, KostenGewichtung)
+            End If
+            FileClose(10)
+
+            ChDir(model1.installverz)
+            Shell("""" & model1.installverz & "\nnvpl.exe"" """ & WorkDir & """", AppWinStyle.NormalFocus, True)
+            If Not CheckUpdate(WorkDir & "\nnvplout.dat") Then Exit Sub
+
+            ' Per proposal: target function, costs, the inputs, the predicted outputs; numbers or
+            ' class names as the parameter is one.
+            With model1.Netz1
+                VplSpalten = .InputCount + .OutputCount + 2
+                FileOpen(10, WorkDir & "\nnvplout.dat", OpenMode.Input)
+                Input(10, N)
+                ReDim Versuchsplan(N, VplSpalten)
+                For i = 1 To N
+                    For j = 1 To VplSpalten
+                        If (j > 2 And j <= .InputCount + 2 AndAlso .InputClNum(j - 2) > 0) Or (j > .InputCount + 2 AndAlso .OutputClNum(j - .InputCount - 2) > 0) Then
+                            Input(10, Klasse)
+                            Versuchsplan(i, j) = Klasse
+                        Else
+                            Input(10, Zahl)
+                            Versuchsplan(i, j) = Zahl
+                        End If
+                    Next
+                Next
+                FileClose(10)
+            End With
+            VorschlaegeCount = N
+            TextBox3.Text = N
+            ErgebnisAusgabe()
+            TabControl1.SelectedIndex = TabControl1.TabCount - 1
+            DGV5.ClearSelection()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            FileClose(10)
+        End Try
+    End Sub
+
     Private Sub Button16_Click(sender As Object, e As EventArgs) Handles Button16.Click
         If VersionType = "Demo" Then
             MsgBox(All_Labels(246, Language))
