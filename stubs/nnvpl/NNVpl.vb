@@ -12,7 +12,7 @@
 '     Value (class output: 1-based class index), Penalty,
 '   GesamtKonzentration, VorschlaegeCount, Kostenschalter (0/1),
 '   only with costs: cost file, KostenType (-1 "<", 0 "=", 1 ">"), SollKosten, KostenGewichtung.
-' nnvplout.dat, a value a line for the form's Input() (numbers invariant, strings in quotes):
+' nnvplout.dat, a value a line for the form's Input() (numbers invariant, 7 digits; strings quoted):
 '   N (proposals written, at most VorschlaegeCount), then per proposal, best first: the target
 '   function, the costs (0 without), each input (number or class name), each predicted output
 '   (number or class name).
@@ -129,8 +129,8 @@ Module NNVpl
                 For i As Integer = 1 To n : Aus.Add(If(KlNamen(i).Length = 1, CObj(k.Item1(i)), KlNamen(i)(CInt(k.Item1(i))))) : Next
                 For j As Integer = 1 To l : Aus.Add(If(Netz.OutputClNum(j) = 0, CObj(CDbl(Yout(j))), Yout(j))) : Next
             Next
-            ' Numbers in invariant culture, strings in quotes, as VB's Input() reads them.
-            File.WriteAllLines(Path.Combine(Ordner, "nnvplout.dat"), Aus.Select(Function(w) If(TypeOf w Is String, """" & CStr(w) & """", CDbl(w).ToString("R", Inv))))
+            ' Numbers invariant to the 7 digits of the net's values, strings quoted, for VB's Input().
+            File.WriteAllLines(Path.Combine(Ordner, "nnvplout.dat"), Aus.Select(Function(w) If(TypeOf w Is String, """" & CStr(w) & """", CDbl(w).ToString("G7", Inv))))
             Return 0
         Catch ex As Exception
             Console.Error.WriteLine("nnvpl: " & ex.ToString())
