@@ -358,8 +358,9 @@ Public Class ModelCreator
 
     ''' <summary>
     ''' Writes a batch file (.cob, one token a line) that repeats the current model: open the
-    ''' data, identifiers, outputs, passive parameters, training with the current settings and
-    ''' the documentation, in the commands BatchModeExecution reads.
+    ''' data, identifiers, outputs, passive parameters, transformations, input assignment,
+    ''' training with the current settings and the documentation, in the commands
+    ''' BatchModeExecution reads.
     ''' </summary>
     Public Sub CreateBatchFile()
         Dim sd As New SaveFileDialog
@@ -388,6 +389,30 @@ Public Class ModelCreator
                         Next
                         w.WriteLine("}")
                     End If
+                End If
+            Next
+            ' Transformations other than the linear default, as column and type.
+            Dim Trafos As List(Of Integer) = Enumerable.Range(1, .NNParamsges).Where(Function(p) Netz1.NNEA(p) <> "K" And Netz1.NNAP(p) = "A" And Netz1.TrafoType(p) <> "Lin").ToList()
+            If Trafos.Count > 0 Then
+                w.WriteLine("!transformationstype") : w.WriteLine("{")
+                For Each p As Integer In Trafos
+                    w.WriteLine(p) : w.WriteLine(.TrafoType(p))
+                Next
+                w.WriteLine("}")
+            End If
+            ' Per output column the input columns switched off for it (0) or monotone (2).
+            For Each Wert As Integer In {0, 2}
+                Dim Block As New List(Of String)
+                For o As Integer = 1 To .OutputCount
+                    Dim Eingaenge As List(Of String) = Enumerable.Range(1, .InputCount).Where(Function(k) Netz1.NNIOZuordnung(o, k) = Wert).Select(Function(k) CStr(Netz1.InputParentIndex(k))).ToList()
+                    If Eingaenge.Count > 0 Then
+                        Block.Add(CStr(.OutputParentIndex(o))) : Block.Add("{") : Block.AddRange(Eingaenge) : Block.Add("}")
+                    End If
+                Next
+                If Block.Count > 0 Then
+                    w.WriteLine(If(Wert = 0, "!io-zuordnung", "!io-zuordnung_mono")) : w.WriteLine("{")
+                    Block.ForEach(Sub(z) w.WriteLine(z))
+                    w.WriteLine("}")
                 End If
             Next
             w.WriteLine("!lernen automatisch") : w.WriteLine("{")

@@ -483,11 +483,10 @@ Partial Public Class NNToolNet
         reader1.Close()
 
         Befehlspos = 1
-        ' Stops only when NextCommand leaves Befehlspos equal to BefehlsAnzahl, so NextCommand
-        ' must advance the position.
+        ' Stops once NextCommand has moved past the last token, so the last command runs too.
         Do
             NextCommand()
-        Loop Until Befehlspos = BefehlsAnzahl
+        Loop Until Befehlspos > BefehlsAnzahl
 
     End Sub
 
