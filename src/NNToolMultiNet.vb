@@ -763,7 +763,7 @@ AnalErr:
                     For n = 1 To o
                         onr = onr + 1
                         If onr = i Then
-                            cl = alle_netze(j).NNOutzuord(n)
+                            cl = alle_netze(j).OutputParentIndex(n)
                             AllOutputClnum = alle_netze(j).NNClnum(cl)
                             Exit Property
                         End If
@@ -1217,7 +1217,7 @@ AnalErr:
             For j = 1 To notgesamtnet
                 dydx(j, n) = 0
             Next
-            ioz = alle_netze(1).NNInpzuord(n)
+            ioz = alle_netze(1).InputParentIndex(n)
             z = alle_netze(1).NNClnum(ioz)
             If z = 0 Then
                 ' xin(n) must be numeric text here.
@@ -1254,7 +1254,7 @@ AnalErr:
         notgesamtnet = AllOutputCounts
         For n = 1 To Netneinanz   'Schleife über alle j outputs
 
-            ioz = alle_netze(1).NNInpzuord(n) 'Angabe des inputwertes
+            ioz = alle_netze(1).InputParentIndex(n) 'Angabe des inputwertes
             z = alle_netze(1).NNClnum(ioz)
             If z = 0 Then
                 inscale = alle_netze(1).NNMax(ioz) - alle_netze(1).NNMin(ioz)

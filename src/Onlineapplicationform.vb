@@ -459,8 +459,9 @@ lbError2:
             For i = 1 To inpanz
                 DGV4.Rows(i - 1).Cells(0).Value = i
                 DGV4.Rows(i - 1).Cells(1).Value = .InputNames(1, i)
-                DGV4.Rows(i - 1).Cells(2).Value = Sformat(CDbl(.MultiNetInput(i)), 3)
-                DGV4.Rows(i - 1).Cells(3).Value = Sformat(CDbl(.xinp(i)), 3)
+                ' A class input shows its class name.
+                DGV4.Rows(i - 1).Cells(2).Value = If(IsNumeric(.MultiNetInput(i)), Sformat(CDbl(.MultiNetInput(i)), 3), .MultiNetInput(i))
+                DGV4.Rows(i - 1).Cells(3).Value = If(IsNumeric(.xinp(i)), Sformat(CDbl(.xinp(i)), 3), .xinp(i))
                 DGV4.Rows(i - 1).Cells(3).Style.BackColor = Color.White
 
             Next i

@@ -6,7 +6,7 @@ Public Class ToolsTests
         Starten()
     End Sub
 
-    Private Shared Sub Seite(ByVal Reiter As TabControl, ByVal Nr As Integer)
+    Friend Shared Sub Seite(ByVal Reiter As TabControl, ByVal Nr As Integer)
         Reiter.SelectedIndex = Nr
         Application.DoEvents()
     End Sub

@@ -1,0 +1,95 @@
+Imports System.IO
+
+''' <summary>
+''' The entries of the Online-Anwendungen menu and the EAI manager stop at the licence check; each
+''' job is tried with the code behind it, the form created as the menu handler does.
+''' </summary>
+Public Class OnlineTests
+
+    Public Sub New()
+        Starten()
+    End Sub
+
+    ''' <summary>
+    ''' The trained example's prediction of Festigkeit and Energie for a line of Beispiel.pat.
+    ''' </summary>
+    Private Shared Function Netz(ByVal Zeile As String) As Double()
+        Dim Xin(5) As String, Yout(2) As String
+        Array.Copy(Zeile.Split(";"c), 1, Xin, 1, 5)
+        model1.Netz1.NNFunction(Xin, Yout)
+        Return {CDbl(Yout(1)), CDbl(Yout(2))}
+    End Function
+
+    ''' <summary>
+    ''' Records 1 to Anzahl of the example with a column Soll: the measured Festigkeit plus 30.
+    ''' </summary>
+    Private Shared Function Registerdatei(ByVal Anzahl As Integer) As String
+        Dim Zeilen() As String = File.ReadAllLines(model1.PatFile)
+        Dim Datei As String = Path.Combine(model1.path, "Register.pat")
+        File.WriteAllLines(Datei, {Zeilen(0) & ";Soll"}.Concat(Zeilen.Skip(1).Take(Anzahl).
+            Select(Function(z) z & ";" & CStr(CDbl(z.Split(";"c)(6)) + 30))))
+        Return Datei
+    End Function
+
+    <Fact>
+    Public Sub AnOnlineApplicationRunsARegisterFileThroughItsController()
+        BeispielTrainiert()
+        Dim Register As String = Registerdatei(5)
+        Dim Mna As String = Path.Combine(model1.path, "Online.mna")
+        Assert.Contains(All_Labels(246, Language), Meldungen(Sub() mdi.ToolStripMenuItem1.PerformClick()).Single())
+        ' As Neue Online-Anwendung does behind the licence check.
+        OLAForm = New OnLineApplicationForm With {.MdiParent = mdi}
+        OLAForm.Show()
+        Dim Texte As List(Of String) = Meldungen(
+            Sub()
+                With OLAForm
+                    Dateiwahl(Path.Combine(model1.path, "Beispiel.dsc"), Sub() .Button4.PerformClick())
+                    Dateiwahl(Register, Sub() .Button27.PerformClick())
+                    ' Festigkeit to the set point in column 9, by Temperatur within 20..120.
+                    ToolsTests.Seite(.TabControl1, 2)
+                    .ComboBox3.SelectedIndex = 8
+                    .Button1.PerformClick()
+                    ToolsTests.Seite(.TabControl1, 3)
+                    .TextBox1.Text = "20"
+                    .TextBox15.Text = "120"
+                    .Button3.PerformClick()
+                    ToolsTests.Seite(.TabControl1, 0)
+                    Dateiwahl(Mna, Sub() .Button15.PerformClick())
+                    ToolsTests.Seite(.TabControl1, 4)
+                    .TextBox7.Text = "10"
+                    .Button22.PerformClick()
+                    Dim Ende As Date = Now.AddSeconds(60)
+                    Do While .Timer1.Enabled And Now < Ende
+                        Application.DoEvents()
+                        Threading.Thread.Sleep(10)
+                    Loop
+                End With
+            End Sub)
+        Assert.Empty(Texte)
+        Assert.Equal(Mna, OLAForm.Text)
+        Dim Aus() As String = File.ReadAllLines(Path.Combine(model1.path, "Beispiel_Output.txt"))
+        Assert.Equal(6, Aus.Length)
+        Assert.EndsWith("Soll;Festigkeit" & All_Labels(4037, Language) & ";Energie" & All_Labels(4037, Language) &
+            ";Temperatur" & All_Labels(4038, Language), Aus(0))
+        Dim Eingang() As String = File.ReadAllLines(Register)
+        For r As Integer = 1 To 5
+            Dim f() As String = Aus(r).Split(";"c)
+            ' The prediction is the net's for the record; the controller's Temperatur brings the
+            ' predicted Festigkeit to the set point: by README's formula, 30 / 1.5 = 20 degrees more.
+            Assert.Equal(Netz(Eingang(r))(0), CDbl(f(9)), 3)
+            ' Record 4 (112.5 degrees) would need more than the upper limit 120.
+            Dim Stell As Double = CDbl(f(11))
+            If r = 4 Then
+                Assert.Equal(120.0, Stell)
+                Continue For
+            End If
+            Assert.InRange(Stell - CDbl(f(1)), 14.0, 26.0)
+            f(1) = CStr(Stell)
+            Assert.InRange(Netz(String.Join(";", f))(0) - CDbl(f(8)), -1.0, 1.0)
+        Next
+        ' EvaluateRecord only predicts.
+        OLAForm.EvaluateRecord = Eingang(3)
+        Assert.Equal(Netz(Eingang(3))(1), OLAForm.PredictedVariable(2), 3)
+    End Sub
+
+End Class
