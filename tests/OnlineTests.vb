@@ -92,4 +92,48 @@ Public Class OnlineTests
         Assert.Equal(Netz(Eingang(3))(1), OLAForm.PredictedVariable(2), 3)
     End Sub
 
+    ''' <summary>
+    ''' The user module Summe = 5 + Festigkeit + Energie (range 300..700), made with the editor and
+    ''' saved as Datei.
+    ''' </summary>
+    Private Shared Sub Modul(ByVal Datei As String)
+        UMAForm = New UserModuleApplicationForm With {.MdiParent = mdi}
+        UMAForm.Show()
+        With UMAForm
+            Dim Namen() As String = {"Festigkeit", "Energie", "Summe"}
+            For i As Integer = 0 To 2
+                .DataGridView1.Rows(i).Cells(1).Value = Namen(i)
+            Next
+            .DataGridView1.Rows(2).Cells(2).Value = "300"
+            .DataGridView1.Rows(2).Cells(3).Value = "700"
+            .DataGridView2.Rows(0).Cells(1).Value = "5"
+            .DataGridView2.Rows(0).Cells(3).Value = "1"
+            Assert.Contains("Summe.mod", Meldungen(Sub() Dateiwahl(Datei, Sub() .Button1.PerformClick())).Single())
+        End With
+    End Sub
+
+    <Fact>
+    Public Sub AUserModuleIsCreatedSavedAndReopened()
+        Assert.Contains(All_Labels(246, Language), Meldungen(Sub() mdi.NeuesUsermoduleToolStripMenuItem.PerformClick()).Single())
+        Dim Datei As String = Path.Combine(Path.GetDirectoryName(Beispiel()), "Summe.mod")
+        Modul(Datei)
+        UMAForm.Close()
+        ' As Usermodule öffnen does behind the licence check.
+        UMAForm = New UserModuleApplicationForm With {.MdiParent = mdi}
+        UMAForm.UMLoad(Datei)
+        UMAForm.Show()
+        With UMAForm
+            Assert.Equal({"Festigkeit", "Energie", "Summe"}, .DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)))
+            Assert.Equal(700.0, CDbl(.DataGridView1.Rows(2).Cells(3).Value))
+            Assert.Equal("Summe", .DataGridView2.Rows(0).Cells(0).Value)
+            Assert.Equal({5.0, 1.0, 1.0}, Enumerable.Range(1, 3).Select(Function(j) CDbl(.DataGridView2.Rows(0).Cells(j).Value)))
+            Assert.Equal(0, .ComboBox1.SelectedIndex)
+        End With
+        Dim UM As New NNUserModule
+        Assert.True(UM.UMLoadF(Datei))
+        Dim Y(1) As String
+        UM.nnfunction({"", "2", "3"}, Y)
+        Assert.Equal("10", Y(1))
+    End Sub
+
 End Class
