@@ -1070,7 +1070,7 @@ AnalErr:
     ''' Sizes the shared buffers. MaxVectorLength is the largest input or output count of any net,
     ''' and intermediate_outputs holds the sum of all outputs, flagged or not. Example: nets with 4
     ''' in/3 out and 3 in/2 out give 4, 7 inputs and 5 outputs. Must run again after nets are added
-    ''' or replaced, before MultiNetFunction.
+    ''' or replaced, before MultiNetFunction; it also sizes the chain's input and output vectors.
     ''' </summary>
     Public Sub MultinetInit()                                       'nach Laden Multinetz-Datei
         Dim anz, netanz, n, netnanz As Integer
@@ -1096,6 +1096,8 @@ AnalErr:
         ReDim intermediate_inputs(anz)
         ReDim intermediate_outputs(netnanz)
         ReDim intermediate_output_index(alle_netze_count)
+        ReDim xinputvector(alle_netze(1).InputCount)
+        ReDim youtputvector(AllOutputCounts)
     End Sub
     Private Sub MultiNetFunction_old(ByRef xin() As String, ByRef yout() As String)
         Dim netanz, netnname, n As Integer

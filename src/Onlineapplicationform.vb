@@ -135,11 +135,30 @@ Public Class OnLineApplicationForm
         Button26.Enabled = False
     End Sub
     ''' <summary>
-    ''' Row 0 is the register file, in yellow. Rows 1 to NetCounts are the nets, light blue, or
-    ''' green when NetType is 2. The filter boxes are refilled from the model because Button15 reads
-    ''' them back on save.
+    ''' The nets with the register file in row 0. The filter boxes are refilled from the model
+    ''' because Button15 reads them back on save.
     ''' </summary>
     Public Sub KonfigurationAusgabe()
+        Dim i As Integer
+        NetzTabelle(DGV2, MNA, MNA.MultiNetRegisterFilename, MNA.RegisterFileColumnCounts)
+        With ComboBox1
+            .Items.Clear()
+            .Items.Add(All_Labels(4032, Language))
+            For i = 1 To MNA.NetCounts
+                .Items.Add(i & " = " & MNA.NetApplication(i))
+            Next i
+            .SelectedIndex = 0
+        End With
+        TextBox8.Text = MNA.InputFilter
+        TextBox9.Text = MNA.OffSetAlpha
+        TextBox14.Text = MNA.MaxIterationen
+        DGV2.ClearSelection()
+    End Sub
+    ''' <summary>
+    ''' Row 0 is the data file Datei with its column count, in yellow. Rows 1 to NetCounts are the
+    ''' nets, light blue, or green when NetType is 2. The multinet form shows its nets the same way.
+    ''' </summary>
+    Friend Shared Sub NetzTabelle(ByVal DGV2 As DataGridView, ByVal MNA As NNToolMultiNet, ByVal Datei As String, ByVal Spalten As Integer)
         Dim i As Integer
         Dim Netzanzahl As Integer
         Netzanzahl = MNA.NetCounts
@@ -161,12 +180,12 @@ Public Class OnLineApplicationForm
         End With
         With MNA
             DGV2.Rows(0).Cells(0).Value = 0
-            DGV2.Rows(0).Cells(1).Value = NNToolNet.pathfile(.MultiNetRegisterFilename)
-            DGV2.Rows(0).Cells(2).Value = NNToolNet.appfile(.MultiNetRegisterFilename) & "." & NNToolNet.Extensionfile(.MultiNetRegisterFilename)
+            DGV2.Rows(0).Cells(1).Value = NNToolNet.pathfile(Datei)
+            DGV2.Rows(0).Cells(2).Value = NNToolNet.appfile(Datei) & "." & NNToolNet.Extensionfile(Datei)
 
             DGV2.Rows(0).Cells(2).Style.BackColor = Color.Yellow
 
-            DGV2.Rows(0).Cells(4).Value = .RegisterFileColumnCounts
+            DGV2.Rows(0).Cells(4).Value = Spalten
             For i = 1 To Netzanzahl
                 DGV2.Rows(i).Cells(0).Value = i
                 DGV2.Rows(i).Cells(1).Value = .NetPath(i)
@@ -179,18 +198,6 @@ Public Class OnLineApplicationForm
                 DGV2.Rows(i).Cells(4).Value = .NetOutputCounts(i)
             Next i
         End With
-        With ComboBox1
-            .Items.Clear()
-            .Items.Add(All_Labels(4032, Language))
-            For i = 1 To MNA.NetCounts
-                .Items.Add(i & " = " & MNA.NetApplication(i))
-            Next i
-            .SelectedIndex = 0
-        End With
-        TextBox8.Text = MNA.InputFilter
-        TextBox9.Text = MNA.OffSetAlpha
-        TextBox14.Text = MNA.MaxIterationen
-        DGV2.ClearSelection()
     End Sub
     ''' <summary>
     ''' Fills DGV3 with the inputs of net 1 in rows 0 to inpanz - 1 and the outputs in the rows
@@ -957,50 +964,11 @@ lbError2:
         End If
         If SavePATools.ShowDialog(Me) = DialogResult.OK Then
             PATFileName = SavePATools.FileName
-            Dim PredFlag As Integer
             With MNA
                 If .OutputFile = "" Then
                     .OutputFile = NNToolNet.pathfile(PATFileName) & "\" & NNToolNet.appfile(PATFileName) & "_output.txt"
                 End If
-                Dim netind As Integer
-                ' Developer changed to protects Errors //
-                For netind = 1 To .NetCounts
-                    If .OutputNetNumber(netind) > 0 Then PredFlag = 0
-                Next netind
-                If PredFlag = 1 Then
-                    'no prediction error
-                    MsgBox(All_Labels(4050, Language))
-                    Exit Sub
-                End If
-
-                ' For nets 2 to NetCounts, each net needs a first input source. The outputs of its
-                ' up to three source nets must also add up to its input count. For example, net 3
-                ' fed by net 1 (4 outputs) and net 2 (2 outputs) must have 6 inputs.
-                If .NetCounts > 1 Then
-                    For netind = 2 To .NetCounts
-                        If .InputSource(1, netind) = 0 Then
-                            MsgBox(All_Labels(4051, Language) & netind)
-                            Exit Sub
-                        End If
-                    Next netind
-                    For netind = 2 To .NetCounts
-                        Dim sumanz As Integer
-                        Dim i As Integer
-                        Dim inpznds As Integer
-                        Dim anz As Integer
-                        sumanz = 0
-                        For i = 1 To 3
-                            inpznds = .InputSource(i, netind)
-                            anz = 0
-                            If inpznds > 0 Then anz = .NetOutputCounts(inpznds)
-                            sumanz += anz
-                        Next i
-                        If sumanz <> .NetInputCounts(netind) Then
-                            MsgBox(All_Labels(4052, Language) & netind)
-                            Exit Sub
-                        End If
-                    Next netind
-                End If
+                If Not KetteGeprueft(MNA) Then Exit Sub
 
                 If .InputFile = "" Then
                     MsgBox(All_Labels(4053, Language))
@@ -1019,6 +987,47 @@ lbError2:
             OLASaved = True
         End If
     End Sub
+
+    ''' <summary>
+    ''' Some net must give the prediction. For nets 2 to NetCounts, each net needs a first input
+    ''' source, and the outputs of its up to three source nets must add up to its input count. For
+    ''' example, net 3 fed by net 1 (4 outputs) and net 2 (2 outputs) must have 6 inputs. The first
+    ''' fault is shown; the multinet form checks its chain the same way.
+    ''' </summary>
+    Friend Shared Function KetteGeprueft(ByVal MNA As NNToolMultiNet) As Boolean
+        Dim netind As Integer
+        With MNA
+            If .AllOutputCounts = 0 Then
+                'no prediction error
+                MsgBox(All_Labels(4050, Language))
+                Return False
+            End If
+            For netind = 2 To .NetCounts
+                If .InputSource(1, netind) = 0 Then
+                    MsgBox(All_Labels(4051, Language) & netind)
+                    Return False
+                End If
+            Next netind
+            For netind = 2 To .NetCounts
+                Dim sumanz As Integer
+                Dim i As Integer
+                Dim inpznds As Integer
+                Dim anz As Integer
+                sumanz = 0
+                For i = 1 To 3
+                    inpznds = .InputSource(i, netind)
+                    anz = 0
+                    If inpznds > 0 Then anz = .NetOutputCounts(inpznds)
+                    sumanz += anz
+                Next i
+                If sumanz <> .NetInputCounts(netind) Then
+                    MsgBox(All_Labels(4052, Language) & netind)
+                    Return False
+                End If
+            Next netind
+        End With
+        Return True
+    End Function
 
     ''' <summary>
     ''' Picks a new pattern file, which becomes both input file and register file. Its separators

@@ -136,4 +136,85 @@ Public Class OnlineTests
         Assert.Equal("10", Y(1))
     End Sub
 
+    <Fact>
+    Public Sub ATwoNetApplicationIsComposedSavedReloadedAndPredictsAnInputFile()
+        Assert.Contains(All_Labels(246, Language), Meldungen(Sub() mdi.NeueMultinetzanwendungToolStripMenuItem.PerformClick()).Single())
+        BeispielTrainiert()
+        Dim Summe As String = Path.Combine(model1.path, "Summe.mod")
+        Modul(Summe)
+        UMAForm.Close()
+        ' Records 1 to 20 with the measured sum 5 + Festigkeit + Energie.
+        Dim Zeilen() As String = File.ReadAllLines(model1.PatFile).Take(21).ToArray()
+        Dim Eingabe As String = Path.Combine(model1.path, "Eingabe.pat")
+        File.WriteAllLines(Eingabe, {Zeilen(0) & ";Summe"}.Concat(Zeilen.Skip(1).
+            Select(Function(z) z & ";" & CStr(5 + CDbl(z.Split(";"c)(6)) + CDbl(z.Split(";"c)(7))))))
+        Dim Mna As String = Path.Combine(model1.path, "Zwei.mna")
+        ' As Neue Multinetz-Anwendung does behind the licence check.
+        MNAForm = New MultiNetApplicationForm With {.MdiParent = mdi}
+        MNAForm.Show()
+        With MNAForm
+            Dateiwahl(Path.Combine(model1.path, "Beispiel.dsc"), Sub() .Button1.PerformClick())
+            Dateiwahl(Summe, Sub() .Button2.PerformClick())
+            Dateiwahl(Summe, Sub() .Button2.PerformClick())
+            .Button4.PerformClick()
+            ' The module takes the net's two outputs.
+            Assert.Equal(3, .DataGridView1.RowCount)
+            Assert.Equal({"1", "0", "0", "1"}, Enumerable.Range(5, 4).Select(Function(j) CStr(.DataGridView1.Rows(2).Cells(j).Value)))
+            ToolsTests.Seite(.TabControl1, 1)
+            Dateiwahl(Eingabe, Sub() .Button6.PerformClick())
+            Assert.Equal({0, 1, 2, 3, 4, 5, 0, 0, -1}, .DataGridView2.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(2).Value)))
+            ToolsTests.Seite(.TabControl1, 0)
+            Dateiwahl(Mna, Sub() .Button5.PerformClick())
+        End With
+        MNAForm.Close()
+        ' As Multinetz-Anwendung öffnen does behind the licence check.
+        MNAForm = New MultiNetApplicationForm With {.MdiParent = mdi}
+        MNAForm.MNALoad(Mna)
+        MNAForm.Show()
+        Dim Ordner As String = ExcelOrdner()
+        With MNAForm
+            Assert.Equal({"Eingabe.pat", "Beispiel", "Summe"}, .DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(2).Value)))
+            ToolsTests.Seite(.TabControl1, 2)
+            .CheckBox1.Checked = True
+            .CheckBox2.Checked = True
+            .CheckBox3.Checked = True
+            Assert.Contains("Eingabe_Output.txt", Meldungen(Sub() .Button7.PerformClick()).Single())
+        End With
+        ' Record 7 by hand: the net's prediction, then the module's 5 + Festigkeit + Energie.
+        Dim y() As Double = Netz(Zeilen(7))
+        Dim f() As String = File.ReadAllLines(Path.Combine(model1.path, "Eingabe_Output.txt"))(7).Split(";"c)
+        Dim Hand() As Double = {y(0), y(1), 5 + y(0) + y(1)}
+        For j As Integer = 0 To 2
+            Assert.Equal(Hand(j), CDbl(f(9 + j)), 3)
+        Next
+        Assert.Equal(5 + y(0) + y(1), CDbl(Mappe(Ordner).Worksheet(1).Cell(8, 9).Value), 3)
+        ' Mean absolute deviation from the measured sum, and that in % of the range 300..700.
+        Dim Abw As Double = Enumerable.Range(1, 20).Average(Function(r) Math.Abs(5 + Netz(Zeilen(r)).Sum() - CDbl(Zeilen(r).Split(";"c)(6)) - CDbl(Zeilen(r).Split(";"c)(7)) - 5))
+        With MNAForm.DataGridView3.Rows(0)
+            Assert.Equal("Summe", .Cells(1).Value)
+            Assert.InRange(CDbl(.Cells(2).Value), 0.95, 1.0)
+            Assert.Equal(100 * Abw / 400, CDbl(.Cells(3).Value), 3)
+            Assert.Equal(Abw, CDbl(.Cells(4).Value), 3)
+            Assert.Equal(20, CInt(.Cells(5).Value))
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' A net in the chain is asked for its parent indices by NNToolNet's names.
+    ''' </summary>
+    <Fact>
+    Public Sub TheChainsClassNumbersAndDerivativesWorkWithANet()
+        BeispielTrainiert()
+        Dim MNA As New NNToolMultiNet
+        MNA.add_net(Path.Combine(model1.path, "Beispiel.dsc"))
+        MNA.OutputNetNumber(1) = 1
+        MNA.MultinetInit()
+        Assert.Equal(0, MNA.AllOutputClnum(2))
+        Dim Xin() As String = File.ReadAllLines(model1.PatFile)(1).Split(";"c)
+        Dim Y(2) As String, D(2, 5) As Double
+        MNA.MultiNetDeriv(Xin, Y, 0.01, D)
+        ' By README's formula Festigkeit rises by 1.5 per degree.
+        Assert.InRange(D(1, 1), 1.0, 2.0)
+    End Sub
+
 End Class
