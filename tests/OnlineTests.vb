@@ -217,4 +217,38 @@ Public Class OnlineTests
         Assert.InRange(D(1, 1), 1.0, 2.0)
     End Sub
 
+    <Fact>
+    Public Sub TheAddInWorkbookHoldsTheNetsScalingsAndWeights()
+        Assert.Contains(All_Labels(246, Language), Meldungen(Sub() mdi.EAI_ManagerToolStripMenuItem.PerformClick()).Single())
+        BeispielTrainiert()
+        Dim Dsc As String = Path.Combine(model1.path, "Beispiel.dsc")
+        ' As the EAI manager entry does behind the licence check; the net is chosen from its file.
+        EAIManagerForm = New EAI_Manager_Form With {.MdiParent = mdi}
+        EAIManagerForm.Show()
+        Dateiwahl(Dsc, Sub() EAIManagerForm.Button2.PerformClick())
+        Assert.Contains(Path.Combine(model1.path, "LoadNet.xlsx"), Meldungen(Sub() EAIManagerForm.Button1.PerformClick()).Single().Replace("\", "/"))
+        Dim Netz As New NNToolNet
+        Assert.True(Netz.NNLoadF(Dsc))
+        Dim m As Integer = Netz.InputNodeCount, n As Integer = Netz.HiddenNodesCount, l As Integer = Netz.OutputNodeCount
+        Dim Blatt = New ClosedXML.Excel.XLWorkbook(Path.Combine(model1.path, "LoadNet.xlsx")).Worksheet(1)
+        Dim Wert = Function(z As Integer, s As Integer) CDbl(Blatt.Cell(z, s).Value)
+        Assert.Equal({7.0, CDbl(n), 2.0, 1.0}, Enumerable.Range(1, 4).Select(Function(s) Wert(3, s)))
+        ' Temperatur (20 to 120 by README) is scaled linearly; Festigkeit is the first output node.
+        Assert.Equal("Temperatur", Blatt.Cell(6, 2).GetString())
+        Assert.Equal(1.0, Wert(6, 3))
+        Assert.InRange(Wert(6, 4), 20.0, 25.0)
+        Assert.InRange(Wert(6, 5), 115.0, 120.0)
+        Assert.Equal("Festigkeit", Blatt.Cell(8 + m, 2).GetString())
+        For i As Integer = 1 To m + 1
+            For j As Integer = 1 To n
+                Assert.Equal(Netz.InputToHiddenWeight(i, j), CSng(Wert(9 + m + l + i, j)))
+            Next
+        Next
+        For i As Integer = 1 To n
+            For j As Integer = 1 To l
+                Assert.Equal(Netz.HiddenToOutputWeight(i, j), CSng(Wert(11 + m + l + m + 1 + i, j)))
+            Next
+        Next
+    End Sub
+
 End Class
