@@ -302,6 +302,15 @@ Module MainModule
     Public Function XFormat(ByVal stringval As Double, ByVal stellenzahl As Integer) As Double
         XFormat = CDbl(Sformat(stringval, stellenzahl))
     End Function
+    ''' <summary>
+    ''' Gives the grid one column per name, headed by it.
+    ''' </summary>
+    Public Sub Spalten(ByVal Gitter As DataGridView, ByVal ParamArray Namen() As String)
+        Gitter.ColumnCount = Namen.Length
+        For j As Integer = 0 To Namen.Length - 1
+            Gitter.Columns(j).Name = Namen(j)
+        Next
+    End Sub
     Private Sub ReadLastApplications()
         Dim i As Integer
         ' FirstStart stays True unless the file was read without error, so a failed read also

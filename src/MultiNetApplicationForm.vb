@@ -56,12 +56,8 @@ Public Class MultiNetApplicationForm
             Next
         End With
         With DataGridView2
-            .ColumnCount = 4
+            Spalten(DataGridView2, All_Labels(4033, Language), All_Labels(4036, Language), All_Labels(3717, Language), All_Labels(4034, Language))
             .RowCount = MNA.InputFileColumnCounts
-            .Columns(0).Name = All_Labels(4033, Language)
-            .Columns(1).Name = All_Labels(4036, Language)
-            .Columns(2).Name = All_Labels(3717, Language)
-            .Columns(3).Name = All_Labels(4034, Language)
             .Columns(1).Width = 300
             .Columns(3).Width = 300
             For j = 0 To 3
@@ -227,14 +223,9 @@ Public Class MultiNetApplicationForm
         DataGridView3.RowCount = 0
         If Not MNA.MultiNetPrognoseInputfile() Or Not CheckBox3.Checked Then Exit Sub
         With DataGridView3
-            .ColumnCount = 6
+            Spalten(DataGridView3, All_Labels(4029, Language), All_Labels(936, Language), All_Labels(916, Language),
+                All_Labels(917, Language), All_Labels(941, Language), All_Labels(920, Language))
             .RowCount = MNA.NetOutputCounts(MNA.NetCounts)
-            .Columns(0).Name = All_Labels(4029, Language)
-            .Columns(1).Name = All_Labels(936, Language)
-            .Columns(2).Name = All_Labels(916, Language)
-            .Columns(3).Name = All_Labels(917, Language)
-            .Columns(4).Name = All_Labels(941, Language)
-            .Columns(5).Name = All_Labels(920, Language)
             .Columns(1).Width = 300
             For j = 1 To .RowCount
                 .Rows(j - 1).Cells(0).Value = j

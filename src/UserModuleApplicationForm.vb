@@ -59,13 +59,8 @@ Public Class UserModuleApplicationForm
         TextBox2.Text = UM.OutputCount
         ComboBox1.SelectedIndex = UM.USFType
         With DataGridView1
-            .ColumnCount = 5
+            Spalten(DataGridView1, All_Labels(4029, Language), All_Labels(4034, Language), "Min", "Max", All_Labels(508, Language))
             .RowCount = UM.NNParamsges
-            .Columns(0).Name = All_Labels(4029, Language)
-            .Columns(1).Name = All_Labels(4034, Language)
-            .Columns(2).Name = "Min"
-            .Columns(3).Name = "Max"
-            .Columns(4).Name = All_Labels(508, Language)
             .Columns(0).ReadOnly = True
             .Columns(1).Width = 300
             For i = 1 To UM.NNParamsges

@@ -31,30 +31,40 @@ Public Class OnlineTests
         Return Datei
     End Function
 
+    ''' <summary>
+    ''' An online application made with its form and saved as Mna: the trained example, the register
+    ''' file of Registerdatei, Festigkeit brought to the set point in column 9 by Temperatur within
+    ''' 20..120.
+    ''' </summary>
+    Private Shared Sub Online(ByVal Register As String, ByVal Mna As String)
+        ' As Neue Online-Anwendung does behind the licence check.
+        OLAForm = New OnLineApplicationForm With {.MdiParent = mdi}
+        OLAForm.Show()
+        With OLAForm
+            Dateiwahl(Path.Combine(model1.path, "Beispiel.dsc"), Sub() .Button4.PerformClick())
+            Dateiwahl(Register, Sub() .Button27.PerformClick())
+            ToolsTests.Seite(.TabControl1, 2)
+            .ComboBox3.SelectedIndex = 8
+            .Button1.PerformClick()
+            ToolsTests.Seite(.TabControl1, 3)
+            .TextBox1.Text = "20"
+            .TextBox15.Text = "120"
+            .Button3.PerformClick()
+            ToolsTests.Seite(.TabControl1, 0)
+            Dateiwahl(Mna, Sub() .Button15.PerformClick())
+        End With
+    End Sub
+
     <Fact>
     Public Sub AnOnlineApplicationRunsARegisterFileThroughItsController()
         BeispielTrainiert()
         Dim Register As String = Registerdatei(5)
         Dim Mna As String = Path.Combine(model1.path, "Online.mna")
         Assert.Contains(All_Labels(246, Language), Meldungen(Sub() mdi.ToolStripMenuItem1.PerformClick()).Single())
-        ' As Neue Online-Anwendung does behind the licence check.
-        OLAForm = New OnLineApplicationForm With {.MdiParent = mdi}
-        OLAForm.Show()
         Dim Texte As List(Of String) = Meldungen(
             Sub()
+                Online(Register, Mna)
                 With OLAForm
-                    Dateiwahl(Path.Combine(model1.path, "Beispiel.dsc"), Sub() .Button4.PerformClick())
-                    Dateiwahl(Register, Sub() .Button27.PerformClick())
-                    ' Festigkeit to the set point in column 9, by Temperatur within 20..120.
-                    ToolsTests.Seite(.TabControl1, 2)
-                    .ComboBox3.SelectedIndex = 8
-                    .Button1.PerformClick()
-                    ToolsTests.Seite(.TabControl1, 3)
-                    .TextBox1.Text = "20"
-                    .TextBox15.Text = "120"
-                    .Button3.PerformClick()
-                    ToolsTests.Seite(.TabControl1, 0)
-                    Dateiwahl(Mna, Sub() .Button15.PerformClick())
                     ToolsTests.Seite(.TabControl1, 4)
                     .TextBox7.Text = "10"
                     .Button22.PerformClick()
@@ -249,6 +259,45 @@ Public Class OnlineTests
                 Assert.Equal(Netz.HiddenToOutputWeight(i, j), CSng(Wert(11 + m + l + m + 1 + i, j)))
             Next
         Next
+    End Sub
+
+    <Fact>
+    Public Sub TheClosedLoopMovesTheControlledVariableToItsSetPoint()
+        Assert.Contains(All_Labels(246, Language), Meldungen(Sub() mdi.ClosedLoopSimuMenuItem.PerformClick()).Single())
+        BeispielTrainiert()
+        Dim Mna As String = Path.Combine(model1.path, "Regelung.mna")
+        Online(Registerdatei(1), Mna)
+        OLAForm.Close()
+        ' As the Closed Loop Simulation entry does behind the licence check.
+        CLSForm = New ClosedLoopSimulationForm With {.MdiParent = mdi}
+        CLSForm.Show()
+        Dateiwahl(Mna, Sub() CLSForm.Button2.PerformClick())
+        ' Record 1: Temperatur 67, Festigkeit 275.6, set point 305.6 in the file, 300 here.
+        Dim Start() As String = File.ReadAllLines(model1.PatFile)(1).Split(";"c)
+        With CLSForm
+            Assert.Equal(305.6, CDbl(.DataGridView2.Rows(0).Cells(2).Value), 6)
+            .DataGridView2.Rows(0).Cells(2).Value = "300"
+            .TextBox1.Text = "12"
+            .TextBox2.Text = "2"
+            .Button1.PerformClick()
+            Dim Wert = Function(k As Integer, s As Integer) CDbl(.DataGridView1.Rows(k - 1).Cells(s).Value)
+            Assert.Equal(12, .DataGridView1.RowCount)
+            ' A step moves Temperatur by a few degrees; by README's formula the set point needs about
+            ' (300 - 275) / 1.5 = 17 more, reached within the steps.
+            Assert.Equal(300.0, Wert(1, 1))
+            Assert.InRange(Wert(1, 3) - 67, 0.5, 4.0)
+            Assert.True(300 - Wert(1, 2) > 2)
+            Assert.InRange(Wert(12, 2), 299.5, 300.5)
+            Assert.InRange(Wert(12, 3) - 67, 12.0, 22.0)
+            Start(1) = CStr(Wert(12, 3))
+            Assert.Equal(Wert(12, 2), Netz(String.Join(";", Start))(0), 1)
+            .Button3.PerformClick()
+        End With
+        With Kind(Of VerlaufsPlotForm)()
+            Assert.Equal(2, .LinesCount)
+            Assert.Equal(12, .PointsCount)
+            Assert.Equal(300.0F, .YValues(1, 12))
+        End With
     End Sub
 
 End Class
