@@ -167,6 +167,8 @@ Public Class OnlineTests
             Dateiwahl(Summe, Sub() .Button2.PerformClick())
             Dateiwahl(Summe, Sub() .Button2.PerformClick())
             .Button4.PerformClick()
+            .DataGridView1.CurrentCell = .DataGridView1.Rows(2).Cells(0)
+            Dateiwahl(Summe, Sub() .Button3.PerformClick())
             ' The module takes the net's two outputs.
             Assert.Equal(3, .DataGridView1.RowCount)
             Assert.Equal({"1", "0", "0", "1"}, Enumerable.Range(5, 4).Select(Function(j) CStr(.DataGridView1.Rows(2).Cells(j).Value)))
