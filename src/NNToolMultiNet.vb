@@ -763,7 +763,7 @@ AnalErr:
                     For n = 1 To o
                         onr = onr + 1
                         If onr = i Then
-                            cl = alle_netze(j).NNOutzuord(n)
+                            cl = alle_netze(j).OutputParentIndex(n)
                             AllOutputClnum = alle_netze(j).NNClnum(cl)
                             Exit Property
                         End If
@@ -1070,7 +1070,7 @@ AnalErr:
     ''' Sizes the shared buffers. MaxVectorLength is the largest input or output count of any net,
     ''' and intermediate_outputs holds the sum of all outputs, flagged or not. Example: nets with 4
     ''' in/3 out and 3 in/2 out give 4, 7 inputs and 5 outputs. Must run again after nets are added
-    ''' or replaced, before MultiNetFunction.
+    ''' or replaced, before MultiNetFunction; it also sizes the chain's input and output vectors.
     ''' </summary>
     Public Sub MultinetInit()                                       'nach Laden Multinetz-Datei
         Dim anz, netanz, n, netnanz As Integer
@@ -1096,6 +1096,8 @@ AnalErr:
         ReDim intermediate_inputs(anz)
         ReDim intermediate_outputs(netnanz)
         ReDim intermediate_output_index(alle_netze_count)
+        ReDim xinputvector(alle_netze(1).InputCount)
+        ReDim youtputvector(AllOutputCounts)
     End Sub
     Private Sub MultiNetFunction_old(ByRef xin() As String, ByRef yout() As String)
         Dim netanz, netnname, n As Integer
@@ -1217,7 +1219,7 @@ AnalErr:
             For j = 1 To notgesamtnet
                 dydx(j, n) = 0
             Next
-            ioz = alle_netze(1).NNInpzuord(n)
+            ioz = alle_netze(1).InputParentIndex(n)
             z = alle_netze(1).NNClnum(ioz)
             If z = 0 Then
                 ' xin(n) must be numeric text here.
@@ -1254,7 +1256,7 @@ AnalErr:
         notgesamtnet = AllOutputCounts
         For n = 1 To Netneinanz   'Schleife über alle j outputs
 
-            ioz = alle_netze(1).NNInpzuord(n) 'Angabe des inputwertes
+            ioz = alle_netze(1).InputParentIndex(n) 'Angabe des inputwertes
             z = alle_netze(1).NNClnum(ioz)
             If z = 0 Then
                 inscale = alle_netze(1).NNMax(ioz) - alle_netze(1).NNMin(ioz)
