@@ -1079,7 +1079,9 @@ Public Class DataRec_Application_Form
                 ' An exception ends drawing for this parameter's column only; the other columns
                 ' are still drawn.
                 Try
-                    horizontallinesStep = 0
+                    ' FirstRecord is drawn at the top edge and LastRecord at the bottom edge, as
+                    ' PictureBox1_MouseMove maps them.
+                    horizontallinesStep = -1
                     For k = FirstRecord To LastRecord
 
 
@@ -1196,7 +1198,33 @@ Public Class DataRec_Application_Form
 #End Region
     Dim MouseMoveParamNr As Integer
 
-    ' Filled by the data reconciliation issue.
+    ''' <summary>
+    ''' The trend of the parameter under the mouse over the evaluated records: line 1 measured
+    ''' (_meas), line 2 reconciled (_pred), for the records in which both are numbers.
+    ''' </summary>
     Private Sub ShowVLPlot()
+        Dim j As Integer = MouseMoveParamNr
+        Dim Records As New List(Of Integer)
+        If Not ValuesCalculated Or j < 1 Or j > DR1.ParameterCount Then Exit Sub
+        For i As Integer = 1 To RecordNumber
+            If IsNumeric(_meas(i, j)) And IsNumeric(_pred(i, j)) Then Records.Add(i)
+        Next
+        If Records.Count = 0 Then Exit Sub
+        Dim VPlot As New VerlaufsPlotForm
+        VPlot.PointsCount = Records.Count
+        VPlot.LinesCount = 2
+        VPlot.LineNames(1) = DR1.Parameters(j).Name & All_Labels(501, Language)
+        VPlot.LineNames(2) = DR1.Parameters(j).Name & ": " & All_Labels(4497, Language)
+        For i As Integer = 1 To Records.Count
+            VPlot(1, i) = CSng(_meas(Records(i - 1), j))
+            VPlot(2, i) = CSng(_pred(Records(i - 1), j))
+            VPlot.DataSetIndex(i) = Records(i - 1)
+        Next
+        VPlot.Parametername = DR1.Parameters(j).Name
+        VPlot.RCoeff = DatenVerlaufForm.Korrelation(VPlot)
+        VPlot.Text = Me.Text & ": " & VPlot.Parametername
+        VPlot.MdiParent = mdi
+        VPlot.Icon = mdi.Icon
+        VPlot.Show()
     End Sub
 End Class

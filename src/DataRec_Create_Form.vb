@@ -516,7 +516,7 @@ Public Class DataRec_Create_Form
 
                 For j = 1 To .paramsges
                     If .NNEA(j) = "K" Then
-                        K_parameter = 1
+                        K_parameter = j
                         Exit For
                     End If
                 Next j
