@@ -25,7 +25,7 @@ Partial Module ExcelCommunicationModule
             ' dropped at the end.
             myExcel.visible = True
 
-            DokuModell(XLSht)
+            DokuModell(XLSht, 2213)
 
 
             ' Arbeitsblatt zur Liste hinzufügen, die mit dem Workbook erzeugt wird
@@ -321,10 +321,11 @@ Partial Module ExcelCommunicationModule
 
     End Sub
     ''' <summary>
-    ''' The first three documentation sheets, shared by InpOptRunDoku and AutoDoku: overview,
-    ''' parameter statistics and training settings, each added before the active sheet.
+    ''' The first three documentation sheets, shared by InpOptRunDoku and AutoDoku: overview
+    ''' (under the caller's heading label), parameter statistics and training settings, each added
+    ''' before the active sheet.
     ''' </summary>
-    Private Sub DokuModell(ByVal XLSht As Object)
+    Private Sub DokuModell(ByVal XLSht As Object, ByVal Ueberschrift As Integer)
         Dim i, j, Zeile As Integer
         Dim tempstring As String
 
@@ -341,7 +342,7 @@ Partial Module ExcelCommunicationModule
             .Range("A1:Z1").Font.Bold = True
             .Range("A1:Z1").Font.Size = 14
 
-            .cells(Zeile, 1).value = All_Labels(2213, Language)
+            .cells(Zeile, 1).value = All_Labels(Ueberschrift, Language)
             Zeile += 1
             .cells(Zeile, 1).value = All_Labels(2214, Language)
             .cells(Zeile, 2).value = model1.path

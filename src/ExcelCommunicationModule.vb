@@ -244,7 +244,7 @@ Partial Module ExcelCommunicationModule
             myExcel.workbooks.add
             XLSht = myExcel.activesheet
             myExcel.visible = True
-            DokuModell(XLSht)
+            DokuModell(XLSht, 50)
 
             XLSht.application.Sheets.Add()
             With XLSht.application.activesheet

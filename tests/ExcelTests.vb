@@ -62,6 +62,7 @@ Public Class ExcelTests
         BeispielTrainiert()
         mdi.AutodokuToolStripMenuItem.PerformClick()
         Using Buch As New XLWorkbook(Path.Combine(model1.path, "Beispiel_AutoDoku.xlsx"))
+            Assert.Equal(All_Labels(50, Language), Buch.Worksheet(All_Labels(505, Language)).Cell(1, 1).GetString())
             Assert.Equal(Sformat(model1.Netz1.NNMittel(2), 4), Sformat(Buch.Worksheet(All_Labels(2199, Language)).Cell(4, 5).GetDouble(), 4))
             Assert.Equal("Festigkeit", Buch.Worksheet(All_Labels(932, Language)).Cell(4, 1).GetString())
             Assert.Equal("X", Buch.Worksheet(All_Labels(932, Language)).Cell(4, 2).GetString())

@@ -61,6 +61,7 @@ Public Class InfluenceTests
         Assert.Equal("1", Lauf.DataGridView2.Rows(4).Cells(8).Value)
         Assert.False(model1.InpOptRun)
         Using Buch As New ClosedXML.Excel.XLWorkbook(Path.Combine(model1.path, "Beispiel_Input_Optimization.xlsx"))
+            Assert.Equal(All_Labels(2213, Language), Buch.Worksheet(All_Labels(505, Language)).Cell(1, 1).GetString())
             With Buch.Worksheet(All_Labels(3308, Language))
                 Assert.Equal("Festigkeit", .Cell(3, 1).GetString())
                 Assert.Equal(Lauf.ResultField(2, 6), .Cell(4, 7).GetString())
