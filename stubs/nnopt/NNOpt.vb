@@ -14,13 +14,10 @@
 ' first run starts per StartMode (0 middle, 1 random, 2 best .ptp record), ExchangeCountMax more
 ' at random. KontiEinfluss is not used. nnoptout.dat holds a value a line for the form's Input():
 ' each output and input, Reduktion = ZFEnde / ZFStart, the costs (with costs on), ZFStart, ZFEnde.
-Imports System.Globalization
 Imports System.IO
 
 Module NNOpt
 
-    Private ReadOnly Inv As CultureInfo = CultureInfo.InvariantCulture
-    Private Zeilen() As String, Zeile As Integer
     Private Netz As Object, n, l As Integer
     ' Per input its class names (just the unused 0 for a number) and the node before its first.
     Private KlNamen()() As String, Bereich() As Double, Erster() As Integer
@@ -119,7 +116,7 @@ Module NNOpt
             If MitKosten Then Aus.Add(IstKosten(Bester))
             Aus.Add(ZFStart) : Aus.Add(ZFEnde)
             ' Numbers in invariant culture, strings in quotes, as VB's Input() reads them.
-            File.WriteAllLines(Ergebnis, Aus.Select(Function(w) If(TypeOf w Is String, """" & CStr(w) & """", CDbl(w).ToString("R", Inv))))
+            Ausgeben(Ergebnis, Aus, "R")
             Return 0
         Catch ex As Exception
             Console.Error.WriteLine("nnopt: " & ex.ToString())
@@ -127,19 +124,6 @@ Module NNOpt
         End Try
     End Function
 
-    ' The next line of the input file, without the quotes VB's WriteLine puts around strings.
-    Private Function Naechste() As String
-        Zeile += 1
-        Return Zeilen(Zeile - 1).Trim().Trim(""""c)
-    End Function
-
-    Private Function Zahl() As Double
-        Return Val(Naechste())
-    End Function
-
-    Private Function Ganz() As Integer
-        Return CInt(Zahl())
-    End Function
 
     Private Function Liste(Of T)(ByVal Anzahl As Integer, ByVal Lesen As Func(Of T)) As List(Of T)
         Return Enumerable.Range(1, Anzahl).Select(Function(a) Lesen()).ToList()

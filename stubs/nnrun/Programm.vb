@@ -1,4 +1,4 @@
-' Shared by the stand-ins for the outside engines (nnrun.exe, influ.exe): they lie in the
+' Shared by the stand-ins for the outside engines (nnrun, influ, nnopt and nnvpl): they lie in the
 ' program's folder and work with the program's own classes, which they load at run time, so
 ' their projects need no reference to the program.
 Imports System.IO
@@ -28,6 +28,36 @@ Module Programm
         If Not Netz.NNLoadF(Dsc) Then Throw New IOException(Dsc)
         Return Netz
     End Function
+
+    ''' <summary>
+    ''' The lines of an engine's input file and the number of the next one to read.
+    ''' </summary>
+    Public Zeilen() As String, Zeile As Integer
+
+    ''' <summary>
+    ''' The next line of the input file, without spaces and the quotes VB's WriteLine puts around
+    ''' strings.
+    ''' </summary>
+    Public Function Naechste() As String
+        Zeile += 1
+        Return Zeilen(Zeile - 1).Trim().Trim(""""c).Trim()
+    End Function
+
+    Public Function Zahl() As Double
+        Return Val(Naechste())
+    End Function
+
+    Public Function Ganz() As Integer
+        Return CInt(Zahl())
+    End Function
+
+    ''' <summary>
+    ''' Writes a value a line for VB's Input(): numbers invariant in the given format, strings in
+    ''' quotes.
+    ''' </summary>
+    Public Sub Ausgeben(ByVal Datei As String, ByVal Werte As IEnumerable(Of Object), ByVal Format As String)
+        File.WriteAllLines(Datei, Werte.Select(Function(w) If(TypeOf w Is String, """" & CStr(w) & """", CDbl(w).ToString(Format, Globalization.CultureInfo.InvariantCulture))))
+    End Sub
 
     ''' <summary>
     ''' The program joins paths with "\"; on this system the separator is "/".

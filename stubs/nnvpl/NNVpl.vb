@@ -28,14 +28,11 @@
 ' Proposals: from the best tenth of the feasible candidates (at least VorschlaegeCount) the best
 ' first, then again and again the one farthest from those taken (inputs scaled to their scan
 ' ranges, a different class counting 1); written sorted by the target function.
-Imports System.Globalization
 Imports System.IO
 
 Module NNVpl
 
-    Private ReadOnly Inv As CultureInfo = CultureInfo.InvariantCulture
     Private Const Obergrenze As Integer = 20000
-    Private Zeilen() As String, Zeile As Integer
     Private Netz As Object, n, l, Komp As Integer
     ' Per input: class names (just the unused 0 for a number), the node before its first, role,
     ' scan range and the values scanned (for a class input its class indices).
@@ -130,7 +127,7 @@ Module NNVpl
                 For j As Integer = 1 To l : Aus.Add(If(Netz.OutputClNum(j) = 0, CObj(CDbl(Yout(j))), Yout(j))) : Next
             Next
             ' Numbers invariant to the 7 digits of the net's values, strings quoted, for VB's Input().
-            File.WriteAllLines(Path.Combine(Ordner, "nnvplout.dat"), Aus.Select(Function(w) If(TypeOf w Is String, """" & CStr(w) & """", CDbl(w).ToString("G7", Inv))))
+            Ausgeben(Path.Combine(Ordner, "nnvplout.dat"), Aus, "G7")
             Return 0
         Catch ex As Exception
             Console.Error.WriteLine("nnvpl: " & ex.ToString())
@@ -138,19 +135,6 @@ Module NNVpl
         End Try
     End Function
 
-    ' The next line of the input file, without spaces and the quotes VB's WriteLine may add.
-    Private Function Naechste() As String
-        Zeile += 1
-        Return Zeilen(Zeile - 1).Trim().Trim(""""c).Trim()
-    End Function
-
-    Private Function Zahl() As Double
-        Return Val(Naechste())
-    End Function
-
-    Private Function Ganz() As Integer
-        Return CInt(Zahl())
-    End Function
 
     ' The weighted squared deviation d on the side the type counts (1 ">": below, -1 "<": above).
     Private Function Strafe(ByVal d As Double, ByVal Typ As Integer, ByVal Gewicht As Double) As Double
