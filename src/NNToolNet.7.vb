@@ -427,6 +427,7 @@ Partial Public Class NNToolNet
             transformtype(i) = traftemp(i)
         Next i
         set_delay_data()
+        NetReset()
         ' Marks the dead-time expansion as done.
         schrittzus = 1
     End Sub

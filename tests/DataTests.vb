@@ -145,6 +145,8 @@ Public Class DataTests
     <Fact>
     Public Sub DeadTimesAddShiftedCopiesWithoutAnalysingAgain()
         BeispielAnalysiert()
+        Analyseform1.DataGridView1.Rows(6).Selected = True
+        Analyseform1.Button2.PerformClick()
         model1.TotZeitenSetzen()
         With Analyseform1
             .DataGridView1.Rows(1).Cells(12).Value = "1;2"
@@ -156,8 +158,16 @@ Public Class DataTests
             Assert.Equal("Temperatur  (-1)", .ParameterNames(3))
             Assert.Equal("Temperatur  (-2)", .ParameterNames(4))
             Assert.Equal("K", .NNEA(1))
+            Assert.Equal("A", .NNEA(9))
         End With
         Assert.Equal(10, Analyseform1.DataGridView1.RowCount)
+        model1.Netz1.MultiThreading = True
+        Assert.Empty(Meldungen(AddressOf model1.StartLernen))
+        With model1.Netz1
+            Assert.True(.NetzGeladen, .NNErrorMessage)
+            Assert.Equal(8, .InputCount)
+            Assert.Equal(4, .InputParentIndex(3))
+        End With
     End Sub
 
 End Class
