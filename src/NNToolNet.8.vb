@@ -477,7 +477,8 @@ Partial Public Class NNToolNet
             BefehlsAnzahl += 1
             ReDim Preserve BefehlsPuffer(BefehlsAnzahl)
             rstr = reader1.ReadLine
-            trimm(rstr)
+            ' The values of !path and !application keep their case: file names are case-sensitive under Mono.
+            If BefehlsAnzahl > 1 AndAlso (BefehlsPuffer(BefehlsAnzahl - 1) = "!path" Or BefehlsPuffer(BefehlsAnzahl - 1) = "!application") Then rstr = Trim(Replace(rstr, Chr(9), " ")) Else trimm(rstr)
             BefehlsPuffer(BefehlsAnzahl) = rstr
         Loop Until reader1.EndOfStream
         reader1.Close()
