@@ -444,6 +444,7 @@ Partial Class DataRec_Application_Form
         '
         'DGV1
         '
+        Me.DGV1.AllowUserToAddRows = False
         Me.DGV1.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom)  _
             Or System.Windows.Forms.AnchorStyles.Left)  _
             Or System.Windows.Forms.AnchorStyles.Right),System.Windows.Forms.AnchorStyles)

@@ -1155,6 +1155,8 @@ Public Class DataRec_Application_Form
 
         Dim z As Double
         Dim MouseParamNr, MouseRecNr As Integer
+        ' Mono shrinks this form to nothing when the VL plot opens over it; there is no record to map then.
+        If PictureBox1.Height = 0 Or PictureBox1.Width = 0 Then Exit Sub
         ' Linear map from pixel row to record number inside the window that is currently drawn.
         z = FirstRecord + (e.Y * (LastRecord - FirstRecord)) / PictureBox1.Height
         MouseRecNr = Math.Round(z)

@@ -289,7 +289,7 @@ Public Class DatenBlattForm
         DBDataSpalten += 1
         ' ReDim Preserve can only grow the last dimension. Columns are last here, so a column can
         ' be appended in place.
-        ReDim Preserve DBData(DBDataZeilen, DBDataSpalten)
+        ReDim Preserve DBData(UBound(DBData, 1), DBDataSpalten)
         ReDim Preserve Spaltennamen(DBDataSpalten)
         Dim model As NNToolNet = model1.Netz1
         ' The copy is appended as the last column, not next to its source.

@@ -192,7 +192,7 @@ Public Class MischPultForm
             Dim KompValue As Single
 
 
-            If RezepturStatus(InVarIndex) = 1 Then
+            If (RezepturStatus(InVarIndex) = 1) And RezepturModus Then
                 InValue = CType(InpValue(InVarIndex).Text, Single)
                 KompSum = 0
                 For i = 1 To .InputCount

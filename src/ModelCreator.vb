@@ -52,13 +52,13 @@ Public Class ModelCreator
             For Each Item As ToolStripItem In {.DatenblattToolStripMenuItem, .DatenverlaufToolStripMenuItem,
                     .KennungenDeaktivierenToolStripMenuItem, .KennungenToolStripButton, .AnalyseToolStripMenuItem,
                     .AnalyseToolStripButton, .DatenUnterbrechungenMenuItem, .ParameterGlaettenToolStripMenuItem,
-                    .DatenfileReduzierenToolStripMenuItem, .DataReconciliationToolStripMenuItem}
+                    .DatenfileReduzierenToolStripMenuItem}
                 Item.Enabled = Stufe >= 1
             Next
             For Each Item As ToolStripItem In {.ParameterSetzenToolStripMenuItem, .ParameterSetzenToolStripButton,
                     .CrossCorrelationsToolStripMenuItem, .OptimaleEingaengeToolStripMenuItem, .TotzeitenToolStripMenuItem,
                     .LernparameterSetzenToolStripMenuItem, .LernParameterToolStripButton, .LernvorgangStartenToolStripMenuItem,
-                    .StartLernenToolStripButton, .InputOptimierungslaufToolStripMenuItem}
+                    .StartLernenToolStripButton, .InputOptimierungslaufToolStripMenuItem, .DataReconciliationToolStripMenuItem}
                 Item.Enabled = Stufe >= 2
             Next
             For Each Item As ToolStripItem In {.PrognoseLernsetToolStripMenuItem, .TestSetToolStripButton,

@@ -646,7 +646,7 @@ L0:
             Return True
         Catch
             FileClose(10)
-            errmes = All_Labels(3804, Language) & " " & Datei
+            errmes = All_Labels(3802, Language) & " " & Datei
             Return False
         End Try
     End Function

@@ -824,6 +824,7 @@ Partial Class OnLineApplicationForm
         '
         'DGV5
         '
+        Me.DGV5.AllowUserToAddRows = False
         Me.DGV5.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)

@@ -190,6 +190,7 @@ Partial Public Class OptimierungForm
                         .Cells(0).Value = i
                         If model1.Netz1.InputClNum(i) = 0 Then
                             .Cells(1).Value = model1.Netz1.InputNames(i)
+                            .Cells(1).Style.BackColor = Color.Empty
                             .Cells(2).Value = Sformat(FreeInputMin(i), 4)
                             .Cells(3).Value = Sformat(FreeInputMax(i), 4)
                         Else

@@ -433,6 +433,7 @@ Public Class TrainingResultsForm
                     Next
                 Next
                 CMForm.Parametername = .OutputNames(j)
+                CMForm.RCoeff = CSng(RCoeff)
                 Plot = CMForm
             ElseIf Art = 0 Then
                 Dim SPlot As New ScatterPlotForm

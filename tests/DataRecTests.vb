@@ -97,6 +97,7 @@ Public Class DataRecTests
         model1.PatFile = Path.Combine(Folder, "lin.pat")
         Records.AddRange(LinearData(model1.PatFile))
         model1.LoadPatfile()
+        Assert.False(mdi.DataReconciliationToolStripMenuItem.Enabled)
         model1.Netz1.Kennung(6)
         model1.Analyse()
         Assert.Empty(Meldungen(Sub() mdi.DataReconciliationToolStripMenuItem.PerformClick()))

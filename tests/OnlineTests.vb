@@ -77,6 +77,7 @@ Public Class OnlineTests
             End Sub)
         Assert.Empty(Texte)
         Assert.Equal(Mna, OLAForm.Text)
+        Assert.Equal({"Festigkeit", "Energie"}, OLAForm.DGV5.Rows.Cast(Of DataGridViewRow).Where(Function(z) Not z.IsNewRow).Select(Function(z) CStr(z.Cells(1).Value)))
         Dim Aus() As String = File.ReadAllLines(Path.Combine(model1.path, "Beispiel_Output.txt"))
         Assert.Equal(6, Aus.Length)
         Assert.EndsWith("Soll;Festigkeit" & All_Labels(4037, Language) & ";Energie" & All_Labels(4037, Language) &
