@@ -327,7 +327,7 @@ Partial Public Class NNToolNet
         h = 1
         While h > 0
             i = h
-            h = InStr(h + 1, filen.Replace("/", "\"), "\", CompareMethod.Binary)
+            h = InStr(h + 1, Replace(filen, "/", "\"), "\", CompareMethod.Binary)
         End While
         pathfile = Left(filen, i - 1)
         Return pathfile
@@ -354,7 +354,7 @@ Partial Public Class NNToolNet
             h = 1
             While h > 0
                 i = h
-                h = InStr(h + 1, filen.Replace("/", "\"), "\", CompareMethod.Binary)
+                h = InStr(h + 1, Replace(filen, "/", "\"), "\", CompareMethod.Binary)
             End While
             ' LastIndexOf is zero-based while i is a one-based InStr position, so k - i is exactly
             ' the length of the name between the last backslash and the last dot. For

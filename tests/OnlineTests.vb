@@ -55,6 +55,22 @@ Public Class OnlineTests
         End With
     End Sub
 
+    ''' <summary>
+    ''' The run page with a 10 ms clock, until the register file is through.
+    ''' </summary>
+    Private Shared Sub Ablauf()
+        With OLAForm
+            ToolsTests.Seite(.TabControl1, 4)
+            .TextBox7.Text = "10"
+            .Button22.PerformClick()
+            Dim Ende As Date = Now.AddSeconds(60)
+            Do While .Timer1.Enabled And Now < Ende
+                Application.DoEvents()
+                Threading.Thread.Sleep(10)
+            Loop
+        End With
+    End Sub
+
     <Fact>
     Public Sub AnOnlineApplicationRunsARegisterFileThroughItsController()
         BeispielTrainiert()
@@ -64,16 +80,7 @@ Public Class OnlineTests
         Dim Texte As List(Of String) = Meldungen(
             Sub()
                 Online(Register, Mna)
-                With OLAForm
-                    ToolsTests.Seite(.TabControl1, 4)
-                    .TextBox7.Text = "10"
-                    .Button22.PerformClick()
-                    Dim Ende As Date = Now.AddSeconds(60)
-                    Do While .Timer1.Enabled And Now < Ende
-                        Application.DoEvents()
-                        Threading.Thread.Sleep(10)
-                    Loop
-                End With
+                Ablauf()
             End Sub)
         Assert.Empty(Texte)
         Assert.Equal(Mna, OLAForm.Text)
@@ -210,6 +217,31 @@ Public Class OnlineTests
             Assert.Equal(Abw, CDbl(.Cells(4).Value), 3)
             Assert.Equal(20, CInt(.Cells(5).Value))
         End With
+    End Sub
+
+    <Fact>
+    Public Sub AMultiNetApplicationLoadsIntoANewOnlineApplicationAndRunsItsInputFile()
+        BeispielTrainiert()
+        Dim Eingabe As String = Registerdatei(5)
+        Dim Mna As String = Path.Combine(model1.path, "Eins.mna")
+        ' Saved by the multi-net form behind the licence check: the net and its input file.
+        MNAForm = New MultiNetApplicationForm With {.MdiParent = mdi}
+        MNAForm.Show()
+        With MNAForm
+            Dateiwahl(Path.Combine(model1.path, "Beispiel.dsc"), Sub() .Button1.PerformClick())
+            ToolsTests.Seite(.TabControl1, 1)
+            Dateiwahl(Eingabe, Sub() .Button6.PerformClick())
+            ToolsTests.Seite(.TabControl1, 0)
+            Dateiwahl(Mna, Sub() .Button5.PerformClick())
+        End With
+        MNAForm.Close()
+        ' As Neue Online-Anwendung does behind the licence check, then its MNA button.
+        OLAForm = New OnLineApplicationForm With {.MdiParent = mdi}
+        OLAForm.Show()
+        Assert.Equal(All_Labels(4028, Language), Meldungen(Sub() Dateiwahl(Mna, Sub() OLAForm.Button26.PerformClick())).Single().Trim())
+        Assert.Empty(Meldungen(AddressOf Ablauf))
+        ' The last record of the input file, predicted as by the net.
+        Assert.Equal(Netz(File.ReadAllLines(Eingabe)(5))(0), OLAForm.PredictedVariable(1), 3)
     End Sub
 
     ''' <summary>
