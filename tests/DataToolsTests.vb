@@ -109,12 +109,7 @@ Public Class DataToolsTests
     <Fact>
     Public Sub ABatchFileOfTheModelReproducesItInBatchMode()
         ' A folder with capitals, as the default data folder NN-Tool.
-        model1.PatFile = Path.Combine(Path.GetDirectoryName(Beispiel()), "NN-Tool", "Beispiel.pat")
-        Directory.CreateDirectory(Path.GetDirectoryName(model1.PatFile))
-        File.Copy(model1.installverz & "/NN-Tool/Beispiel.pat", model1.PatFile)
-        model1.LoadPatfile()
-        model1.Netz1.Kennung(1)
-        model1.Analyse()
+        BeispielAnalysiert("NN-Tool")
         With model1.Netz1
             .Ausgang(7)
             .Ausgang(8)

@@ -21,10 +21,10 @@ Module Programm
     End Sub
 
     ''' <summary>
-    ''' The example data in a new folder; the program's paths are split at "\" or "/".
+    ''' The example data in a new folder (or a subfolder of it); the program's paths are split at "\" or "/".
     ''' </summary>
-    Public Function Beispiel() As String
-        Dim Folder As String = Path.Combine(Path.GetTempPath(), "nntool_" & Guid.NewGuid().ToString("N"))
+    Public Function Beispiel(Optional ByVal Unterordner As String = "") As String
+        Dim Folder As String = Path.Combine(Path.GetTempPath(), "nntool_" & Guid.NewGuid().ToString("N"), Unterordner)
         Directory.CreateDirectory(Folder)
         File.Copy(Path.Combine(model1.installverz, "NN-Tool", "Beispiel.pat"), Path.Combine(Folder, "Beispiel.pat"))
         Return Path.Combine(Folder, "Beispiel.pat")
@@ -33,8 +33,8 @@ Module Programm
     ''' <summary>
     ''' Opens the data file as File › Open does, marks the identifier column Nr and analyses.
     ''' </summary>
-    Public Sub BeispielAnalysiert()
-        model1.PatFile = Beispiel()
+    Public Sub BeispielAnalysiert(Optional ByVal Unterordner As String = "")
+        model1.PatFile = Beispiel(Unterordner)
         model1.LoadPatfile()
         model1.Netz1.Kennung(1)
         model1.Analyse()
