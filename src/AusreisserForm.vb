@@ -43,8 +43,9 @@ Public Class AusreisserForm
 
             With model1.Netz1
                 For A = 1 To .AusreisserListenLaenge
-                    ' Grid row A-1 shows list entry A because the list is 1-based. The mark and
-                    ' unmark buttons rely on this mapping and on the rows staying in list order.
+                    ' Grid row A-1 shows list entry A because the list is 1-based. Column 0 holds
+                    ' that list index, which the mark and unmark buttons read, so a sorted grid
+                    ' still marks the right entries.
                     DataGridView1.Rows(A - 1).Cells(0).Value = A
                     DataGridView1.Rows(A - 1).Cells(1).Value = .AusreisserListe(A).SatzNr
                     DataGridView1.Rows(A - 1).Cells(2).Value = .AusreisserListe(A).ParameterNr
@@ -77,14 +78,17 @@ Public Class AusreisserForm
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Cursor = System.Windows.Forms.Cursors.WaitCursor
-        Dim F As Single
-        ' Implicit conversion from the text box. Non-numeric text throws here, before the
-        ' calculation runs.
-        F = TextBox1.Text
-        model1.Netz1.CalcAusreisserListeF(F)
+        Try
+            Dim F As Single
+            ' Implicit conversion from the text box. Non-numeric text throws here, before the
+            ' calculation runs.
+            F = TextBox1.Text
+            model1.Netz1.CalcAusreisserListeF(F)
 
-        AusreisserAusgabe()
-        Cursor = System.Windows.Forms.Cursors.Default
+            AusreisserAusgabe()
+        Finally
+            Cursor = System.Windows.Forms.Cursors.Default
+        End Try
 
     End Sub
 
@@ -113,9 +117,8 @@ Public Class AusreisserForm
             For A = 0 To .RowCount - 1
                 If DataGridView1.SelectedRows.Contains(.Rows(A)) Then
 
-                    ' A + 1 turns the 0-based grid row into the 1-based list index. Status 1 marks
-                    ' the entry.
-                    model1.Netz1.AusreisserListeSetStatus(A + 1) = 1
+                    ' Column 0 holds the 1-based list index of the row. Status 1 marks the entry.
+                    model1.Netz1.AusreisserListeSetStatus(.Rows(A).Cells(0).Value) = 1
 
                 End If
             Next
@@ -132,7 +135,7 @@ Public Class AusreisserForm
             For A = 0 To .RowCount - 1
                 If DataGridView1.SelectedRows.Contains(.Rows(A)) Then
 
-                    model1.Netz1.AusreisserListeSetStatus(A + 1) = 0
+                    model1.Netz1.AusreisserListeSetStatus(.Rows(A).Cells(0).Value) = 0
 
                 End If
             Next
@@ -183,6 +186,7 @@ Public Class AusreisserForm
         ' AusreisserAusgabe writes ReduPatfileName back into TextBox4. Without this sync, every
         ' redraw would undo the user's edit.
         ReduPatfileName = TextBox4.Text
+        Button5.Enabled = False
     End Sub
 
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
