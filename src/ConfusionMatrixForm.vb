@@ -278,6 +278,9 @@ Public Class ConfusionMatrixForm
         End If
 
 LE:
+        If MyPen IsNot Nothing Then MyPen.Dispose()
+        If MyPen0 IsNot Nothing Then MyPen0.Dispose()
+        If MyPen1 IsNot Nothing Then MyPen1.Dispose()
         MouseButton = 0
         countest += 1
     End Sub
@@ -451,7 +454,7 @@ LE:
     ''' Renders the same chart at a fixed 600 × 400, independent of the window size. It includes the
     ''' info text if a cell was clicked. It overwrites the shared fields XU..YO, Xhelp, yhelp and
     ''' optticks. Paint recomputes Xhelp and yhelp but restores the ranges only when no drag is
-    ''' active. There is no error trap here, so an out-of-range click index throws.
+    ''' active. There is no error trap here; a click outside the grid leaves the info text out.
     ''' </summary>
     Public Function GenerateBitmap() As Bitmap
         Dim i, klasse As Integer
@@ -598,13 +601,19 @@ LE:
                 YCoord = YU + klasse * (YO - YU) / optticks
                 If YCoord > MouseY Then Exit For
             Next
-            Text = All_Labels(966, Language) & ClNames(i)
-            Gr2.DrawString(Text, fnt, Brushes.Black, XTrafo(MouseX), YTrafo(MouseY))
-            Text = All_Labels(965, Language) & ClNames(klasse)
-            Gr2.DrawString(Text, fnt, Brushes.Black, XTrafo(MouseX), YTrafo(MouseY) + 20)
-            Text = All_Labels(982, Language) & ConfusionMatrix(i, klasse)
-            Gr2.DrawString(Text, fnt, Brushes.Black, XTrafo(MouseX), YTrafo(MouseY) + 40)
+            If i <= optticks And klasse <= optticks Then
+                Text = All_Labels(966, Language) & ClNames(i)
+                Gr2.DrawString(Text, fnt, Brushes.Black, XTrafo(MouseX), YTrafo(MouseY))
+                Text = All_Labels(965, Language) & ClNames(klasse)
+                Gr2.DrawString(Text, fnt, Brushes.Black, XTrafo(MouseX), YTrafo(MouseY) + 20)
+                Text = All_Labels(982, Language) & ConfusionMatrix(i, klasse)
+                Gr2.DrawString(Text, fnt, Brushes.Black, XTrafo(MouseX), YTrafo(MouseY) + 40)
+            End If
         End If
+        MyPen.Dispose()
+        MyPen0.Dispose()
+        MyPen1.Dispose()
+        Gr2.Dispose()
         GenerateBitmap = Bm
         
     End Function
