@@ -20,6 +20,7 @@ Partial Public Class CrossCorrelationsForm
     Private OutCorr(), InpCorr(), Bewertung1(), Performance() As Double
     Private SortPointer2() As Integer
     Private SortField2() As Single
+    Private BewertungOk As Boolean  'True, wenn die letzte Bewertung vollständig war
 
     Public Sub New()
 
@@ -505,7 +506,9 @@ Partial Public Class CrossCorrelationsForm
                 End If
             End With
 
-        Catch
+        Catch ex As Exception
+            DGV4.Rows.Clear()
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -517,6 +520,7 @@ Partial Public Class CrossCorrelationsForm
 
         With model1.Netz1
 
+            BewertungOk = False
             ReDim OutCorr(.InputCount)
             ReDim Bewertung1(.InputCount)
             ReDim InpCorr(.InputCount)
@@ -541,8 +545,8 @@ Partial Public Class CrossCorrelationsForm
 
             If OutStatusCount = 0 Then Exit Sub
 
-            ' Non-numeric text makes CDbl throw. The Catch in OptimumInputsAusgabe then ends the
-            ' output without a message, and DGV4 keeps its old content.
+            ' Non-numeric text makes CDbl throw. The Catch in OptimumInputsAusgabe then clears
+            ' DGV4 and shows the error message.
             w1 = CDbl(TextBox1.Text)  'Gewichtung 1
             w2 = CDbl(TextBox2.Text)  'Gewichtung 2
             w3 = CDbl(TextBox3.Text)  'Gewichtung 3
@@ -634,6 +638,7 @@ Partial Public Class CrossCorrelationsForm
             ' order, so the displayed rank and the inputs each InpCorr was measured against can
             ' differ.
             NNToolNet.Sorter(SortField2, .InputCount, 0, 0, SortPointer2)
+            BewertungOk = True
 
         End With
     End Sub
@@ -663,6 +668,7 @@ Partial Public Class CrossCorrelationsForm
         txt = InputBox(All_Labels(2608, Language), All_Labels(2609, Language))
         ' A cancelled or non-numeric entry changes nothing.
         If Not IsNumeric(txt) Then Exit Sub
+        If Not BewertungOk Then Exit Sub
         schwelle = CSng(txt)
         With model1.Netz1
             i1 = .InputCount
