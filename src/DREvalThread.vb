@@ -91,6 +91,7 @@ Public Class DREvalThread
 
             ' StringVector is only sized once every input has a unique column.
             ReDim StringVector(_anteil)
+            Return True
 
         Catch ex As Exception
             MsgBox(ex.Message)
