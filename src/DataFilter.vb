@@ -54,10 +54,11 @@ Public Class DataFilter
     ''' any error it returns the current culture's separator.
     ''' </summary>
     Public Function DetermineDecSep(ByVal filename As String) As String
+        Dim dataflow As StreamReader = Nothing
 
         Try
 
-            Dim dataflow As New StreamReader(filename)
+            dataflow = New StreamReader(filename)
             Dim s As String
             Dim component() As String
             Dim line As String
@@ -130,9 +131,14 @@ Public Class DataFilter
             ' example, 1000 dots and 60 commas (60 > 50) prompts, while 1000 and 40 does not.
             If OtherDecSepFreq > 0.05 * DecSepFreq And DecSepFreq > 0 Then
                 ' The default answer is character 1 of zero formatted as "0.0", which is the
-                ' current culture's decimal separator. The typed text is returned as the
-                ' separator.
+                ' current culture's decimal separator. A typed Dot or Comma is turned into its
+                ' character; other text is returned as typed.
                 DetermineDecSep = InputBox("Decimal Separator couldn't be determined. Please specify Dot or Comma: ", "Decimal Separator in .pat-File", String.Format("{0:0.0}", 0)(1))
+                If String.Equals(DetermineDecSep.Trim(), "Comma", StringComparison.OrdinalIgnoreCase) Then
+                    DetermineDecSep = ","
+                ElseIf String.Equals(DetermineDecSep.Trim(), "Dot", StringComparison.OrdinalIgnoreCase) Then
+                    DetermineDecSep = "."
+                End If
             End If
 
             If DecSepFreq = 0 Then
@@ -141,6 +147,10 @@ Public Class DataFilter
 
         Catch
             DetermineDecSep = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
+        Finally
+            If dataflow IsNot Nothing Then
+                dataflow.Close()
+            End If
         End Try
 
     End Function
@@ -154,6 +164,7 @@ Public Class DataFilter
         Dim valuenum As Double
         Dim LocalDecSep As String
         Dim LocalCulture As System.Globalization.CultureInfo
+        Dim dataflow2 As StreamReader = Nothing
 
         Try
             ErrorMessage = ""
@@ -202,8 +213,6 @@ Public Class DataFilter
             ReDim RawDataNum(RawDataLinesCount, RawDataParameterCount)
             ReDim RawDataParameters(RawDataParameterCount)
             ReDim RecordIdents(RawDataLinesCount)
-
-            Dim dataflow2 As StreamReader
 
             If RecordIdent Then
                 RecordIdents(0) = component(0)
@@ -283,6 +292,9 @@ Public Class DataFilter
             dataflow2.Close()
             Return (True)
         Catch ex As Exception
+            If dataflow2 IsNot Nothing Then
+                dataflow2.Close()
+            End If
             OpenRawDatafile = False
             ErrorMessage = ex.Message
         End Try
