@@ -123,7 +123,7 @@ Partial Public Class DataRec
 
         appfile = ""
         Try
-            i = 1
+            i = InStr(1, filen.Replace("/", "\"), "\")
             Do While i > 0
                 j = i
                 i = InStr(i + 1, filen.Replace("/", "\"), "\")
@@ -182,11 +182,12 @@ Partial Public Class DataRec
             'numbers of data samples       
 
             i = 0
-            ' Counts the lines after the header. The body runs at least once, so RawDataLinesCount
-            ' is at least 1.
+            j = 0
+            ' Counts the lines after the header up to the last non-empty one, so trailing empty
+            ' lines are not taken as data rows.
             Do
-                myStream0.ReadLine()
-                i = i + 1
+                j = j + 1
+                If myStream0.ReadLine() <> "" Then i = j
             Loop Until (myStream0.EndOfStream)
             myStream0.Close()
             arSource = sSource.Split(";")
@@ -220,7 +221,7 @@ Partial Public Class DataRec
             myStream0.Close()
 
             'open file
-            Dim myStream As New StreamReader(Filename)
+            Using myStream As New StreamReader(Filename)
             sSource = myStream.ReadLine
 
             'Read data
@@ -248,6 +249,7 @@ Partial Public Class DataRec
             Next
 
             myStream.Close()
+            End Using
             Return True
 
         Catch ex As Exception
@@ -1365,7 +1367,7 @@ Partial Public Class DataRec
             Dim X2PC_Filename As String
             Dim PC2X_Filename As String
 
-            Dim myStream0 As New StreamReader(Filename)
+            Using myStream0 As New StreamReader(Filename)
             Path = myStream0.ReadLine
             ' The stored Path line is read past and replaced by the directory of Filename, so the
             ' companion files are looked up next to the .DataRec file.
@@ -1400,6 +1402,7 @@ Partial Public Class DataRec
             RecordIdent = CBool(myStream0.ReadLine)
 
             myStream0.Close()
+            End Using
             ' Only sized: the cells stay Nothing and RawDataNum is not restored, so routines that
             ' read the raw table need OpenPatfile again.
             ReDim RawData(RawDataLinesCount, ParameterCount)
@@ -1459,7 +1462,7 @@ Partial Public Class DataRec
             Dim X2PC_Filename As String
             Dim PC2X_Filename As String
 
-            Dim myStream0 As New StreamReader(Filename)
+            Using myStream0 As New StreamReader(Filename)
             Path = myStream0.ReadLine
             Path = pathfile(Filename)
             Application = myStream0.ReadLine
@@ -1492,6 +1495,7 @@ Partial Public Class DataRec
             RecordIdent = CBool(myStream0.ReadLine)
 
             myStream0.Close()
+            End Using
             ReDim InPut(ParameterCount)
             ReDim OutPut(ParameterCount)
             ReDim PCValue(DegFreedom)
