@@ -140,12 +140,14 @@ Public Class DataRec_Application_Form
                 Next
                 If huhuJJ > 1 Then
                     MsgBox("Multiple occurence of column name:  " & aktlab)
+                    sr.Close()
                     Button8.Enabled = False
                     Me.Cursor = Cursors.Default
                     Exit Function
                 End If
                 If ColumnPointer(j) < 0 Then
                     MsgBox("Input not found in file:  " & aktlab)
+                    sr.Close()
                     Button8.Enabled = False
                     Me.Cursor = Cursors.Default
                     Exit Function
@@ -181,6 +183,7 @@ Public Class DataRec_Application_Form
         Catch ex As Exception
             MsgBox(ex.Message)
             Initialize = False
+            Me.Cursor = Cursors.Default
         End Try
     End Function
 
@@ -280,7 +283,7 @@ Public Class DataRec_Application_Form
                         End If
 
 
-                        If IsNumeric(DR1.OutPut(i)) Then
+                        If IsNumeric(DR1.OutPut(i)) AndAlso IsNumeric(DR1.InPut(i)) Then
 
                             'Am Ausgang haben wir einen Wert
                             .Rows(i - 1).Cells(3).Value = Format(CDbl(DR1.OutPut(i)), "0.0000")
@@ -765,6 +768,7 @@ Public Class DataRec_Application_Form
     ''' </summary>
     Public Sub EvalMTManager()
 
+        Dim sr_meas As StreamReader = Nothing
         Try
             Dim MyStart As Date = Now
             TextBox11.Text = ""
@@ -775,7 +779,6 @@ Public Class DataRec_Application_Form
             Dim rec_per_thread, rec_residue, lastrec, currenttherad, globalcounter As Integer
             Dim local_counter(), column_idx() As Integer
             Dim NumberLine As String
-            Dim sr_meas As StreamReader
             Me.Cursor = Cursors.WaitCursor
 
             If TextBox5.Text = "" Then
@@ -955,6 +958,7 @@ Public Class DataRec_Application_Form
 
                     Next
                     sw.Close()
+                    sr.Close()
 
                     ValuesCalculated = True
 
@@ -970,8 +974,8 @@ Public Class DataRec_Application_Form
 
                         cellstrings = strline.Split(";")
                         Dim maxcol As Integer = cellstrings.GetUpperBound(0)
-                        ' Row 0 holds the header. Non-empty cells are converted with CDbl, so they
-                        ' reach Excel as numbers, while empty cells stay strings.
+                        ' Row 0 holds the header. Numeric cells are converted with CDbl, so they
+                        ' reach Excel as numbers, while other cells stay strings.
                         Dim All_Data(RecordNumber, maxcol) As Object
                         Dim zelle2 As String
                         For xyz1 = 0 To maxcol
@@ -983,7 +987,7 @@ Public Class DataRec_Application_Form
                             For xyz = 0 To maxcol
                                 zelle2 = cellstrings(xyz)
 
-                                If (zelle2 <> "") Then
+                                If IsNumeric(zelle2) Then
                                     All_Data(z, xyz) = CDbl(zelle2)
                                 Else
                                     All_Data(z, xyz) = zelle2
@@ -1004,12 +1008,15 @@ Public Class DataRec_Application_Form
                     'Wir wollen noch die Zeitdifferenz anzeigen
                     Dim Duration As TimeSpan = Now.Subtract(MyStart)
                     TextBox11.Text = Format(Duration.TotalSeconds, "0.00")
+                Else
+                    sr_meas.Close()
                 End If
             End If
 
         Catch ex As Exception
             MsgBox(ex.Message)
             ' The null-conditional Close covers a failure before the files were opened.
+            sr_meas?.Close()
             sr?.Close()
             sw?.Close()
             Me.Cursor = Cursors.Default
@@ -1117,6 +1124,15 @@ Public Class DataRec_Application_Form
                 End Try
 
             Next
+            hellgrau.Dispose()
+            Schwarz.Dispose()
+            Rot.Dispose()
+            Weiß.Dispose()
+            Orange.Dispose()
+            Hell_Rosa.Dispose()
+            Grün.Dispose()
+            Yellow.Dispose()
+            LightBlue.Dispose()
         End If
 
 
