@@ -27,10 +27,11 @@ Partial Module ExcelCommunicationModule
             Next
         End With
         ObjectArrayToExcel(ArrayObject, Zeilenanzahl, Spaltenanzahl, "Ausreisserliste")
-' Any runtime error jumps here and the sub ends without a message. If the failure comes before the
+        Exit Sub
+' Any runtime error jumps here and the sub shows the error message. If the failure comes before the
 ' export call, nothing is sent to Excel.
 ErrHandler:
-
+        MsgBox(Err.Description)
     End Sub
 
     '************************************************************************************************************
@@ -81,10 +82,11 @@ ErrHandler:
                     Next i
                 End With
             End With
-        Catch
+        Catch ex As Exception
 
-            ' Errors are swallowed here. Cells already written and any Excel instance already
+            ' Errors are reported here. Cells already written and any Excel instance already
             ' started stay as they are.
+            MsgBox(ex.Message)
             ExcelSheet = Nothing
         End Try
     End Sub
@@ -138,7 +140,8 @@ ErrHandler:
                 End With
 
             End With
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
             ExcelSheet = Nothing
         End Try
     End Sub
