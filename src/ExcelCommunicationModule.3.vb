@@ -46,10 +46,10 @@ Partial Module ExcelCommunicationModule
             For i = 1 To S3.usedrange.rows.count
                 buff = ""
                 For j = 1 To k - 1
-                    buff = buff & CStr(S3.cells(i, j).value) & ";"
+                    buff = buff & CStr(S3.usedrange.cells(i, j).value) & ";"
                 Next
                 ' The last column gets no trailing semicolon, so three cells give "a;b;c".
-                buff = buff & CStr(S3.cells(i, k).value)
+                buff = buff & CStr(S3.usedrange.cells(i, k).value)
                 Pat.WriteLine(buff)
             Next
             S3 = Nothing

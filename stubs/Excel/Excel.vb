@@ -408,14 +408,14 @@ Namespace ExcelStandIn
         End Function
 
         ''' <summary>
-        ''' From A1 to the last row and column that hold a value.
+        ''' From the first to the last row and column that hold a value.
         ''' </summary>
         Public ReadOnly Property UsedRange As Range
             Get
                 SyncLock Application.Gate
                     Dim Keys = Data.Where(Function(e) e.Value.Value IsNot Nothing).Select(Function(e) e.Key).ToList()
                     If Keys.Count = 0 Then Return New Range(Me, 1, 1, 1, 1)
-                    Return New Range(Me, 1, 1, Keys.Max(Function(k) k.Item1), Keys.Max(Function(k) k.Item2))
+                    Return New Range(Me, Keys.Min(Function(k) k.Item1), Keys.Min(Function(k) k.Item2), Keys.Max(Function(k) k.Item1), Keys.Max(Function(k) k.Item2))
                 End SyncLock
             End Get
         End Property
@@ -468,6 +468,15 @@ Namespace ExcelStandIn
         Public ReadOnly Property Font As Font
             Get
                 Return New Font(Me)
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Cells(r, c) counts from the range's first cell.
+        ''' </summary>
+        Public ReadOnly Property Cells(ByVal Row As Object, ByVal Column As Object) As Range
+            Get
+                Return New Range(Sheet, R1 + CInt(Row) - 1, C1 + CInt(Column) - 1, R1 + CInt(Row) - 1, C1 + CInt(Column) - 1)
             End Get
         End Property
 
