@@ -82,7 +82,7 @@ Partial Module ExcelCommunicationModule
             End With
 
         Catch exp As Exception
-            MsgBox(exp.Message)
+            Throw
         End Try
     End Sub
 
