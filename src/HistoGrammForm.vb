@@ -228,6 +228,7 @@ Public Class HistoGrammForm
             y = XAxisY - h1
             x = LRand + (i - 0.95) * width
             Gr.FillRectangle(Balkenbrush, x, y, d1, h1)
+            Balkenbrush.Dispose()
         Next
 
         p(0).X = XTrafo(XU)
@@ -283,6 +284,10 @@ Public Class HistoGrammForm
                 t = (width - sz.Width) / 2
 
                 x = XU + i * (XO - XU) / XoptTicks
+                p(0).X = XTrafo(x)
+                p(0).Y = XAxisY
+                p(1).X = XTrafo(x)
+                p(1).Y = XAxisY + 8
                 Gr.DrawLines(Axispen, p)
 
                 Gr.DrawString(ClNames(i + 1), Bigfnt, Brushes.Black, XTrafo(x) + t, XAxisY + 5)
@@ -338,7 +343,7 @@ Public Class HistoGrammForm
         s = All_Labels(391, Language)
         If CheckBox2.Checked = True Then s = All_Labels(392, Language)
 
-        Dim sz2 As SizeF = Gr.MeasureString(s, Titlefnt)
+        Dim sz2 As SizeF = Gr.MeasureString(s, Bigfnt)
         t = sz2.Width / 2
         x = YAxisX - t
         y = ORand - 30
@@ -354,13 +359,15 @@ Public Class HistoGrammForm
         If DataNumeric = False Then s = All_Labels(395, Language)
 
 
-        Dim sz3 As SizeF = Gr.MeasureString(s, Titlefnt)
+        Dim sz3 As SizeF = Gr.MeasureString(s, Bigfnt)
         t = sz3.Width / 2
         x = XTrafo(XU + (XO - XU) / 2) - t
         y = XAxisY + 25
         Gr.DrawString(s, Bigfnt, Brushes.Black, x, y)
 
 Fehler:
+        If Graphpen IsNot Nothing Then Graphpen.Dispose()
+        If Axispen IsNot Nothing Then Axispen.Dispose()
 
     End Sub
 
@@ -526,6 +533,7 @@ Fehler:
             y = XAxisY - h1
             x = LRand + (i - 0.95) * width
             Gr.FillRectangle(Balkenbrush, x, y, d1, h1)
+            Balkenbrush.Dispose()
         Next
 
         p(0).X = XTrafo(XU)
@@ -574,6 +582,10 @@ Fehler:
                 t = (width - sz.Width) / 2
 
                 x = XU + i * (XO - XU) / XoptTicks
+                p(0).X = XTrafo(x)
+                p(0).Y = XAxisY
+                p(1).X = XTrafo(x)
+                p(1).Y = XAxisY + 8
                 Gr.DrawLines(Axispen, p)
 
                 Gr.DrawString(ClNames(i + 1), Bigfnt, Brushes.Black, XTrafo(x) + t, XAxisY + 5)
@@ -624,7 +636,7 @@ Fehler:
         s = All_Labels(391, Language)
         If CheckBox2.Checked = True Then s = All_Labels(392, Language)
 
-        sz = Gr.MeasureString(s, Titlefnt)
+        sz = Gr.MeasureString(s, Bigfnt)
         t = sz.Width / 2
         x = YAxisX - t
         y = ORand - 30
@@ -639,13 +651,16 @@ Fehler:
         If CheckBox1.Checked = True Then s = All_Labels(394, Language)
         If DataNumeric = False Then s = All_Labels(395, Language)
 
-        sz = Gr.MeasureString(s, Titlefnt)
+        sz = Gr.MeasureString(s, Bigfnt)
         t = sz.Width / 2
         x = XTrafo(XU + (XO - XU) / 2) - t
         y = XAxisY + 25
         Gr.DrawString(s, Bigfnt, Brushes.Black, x, y)
 
 Fehler:
+        If Graphpen IsNot Nothing Then Graphpen.Dispose()
+        If Axispen IsNot Nothing Then Axispen.Dispose()
+        Gr.Dispose()
         GenerateBitmap = Bm
     End Function
 
