@@ -62,6 +62,7 @@ Public Class InputOptimizer
         Dim Count As Integer
         Dim Netz As NNToolNet
         Dim maxIndex As Integer
+        Dim Abgeschaltet As Boolean
 
         ' CalcInfluence copies Netz.NormInfluence, so CalcInfluencesF has to run first.
         model1.Netz1.EinflussAnalyseSetpoint = False
@@ -164,18 +165,23 @@ Public Class InputOptimizer
 
             NNToolNet.Sorter(SortField, Netz.InputCount, 0, 0, SortPointer)
 
-            ' Takes exactly the first SwitchOffCount ranked inputs and disconnects them from every
-            ' output where they aren't fixed.
-            For h = 1 To SwitchOffCount
+            ' Takes the first SwitchOffCount ranked inputs still connected to some output where
+            ' they aren't fixed, and disconnects them from every output where they aren't fixed.
+            Count = 0
+            For h = 1 To Netz.InputCount
+                If Count >= SwitchOffCount Then Exit For
                 maxIndex = SortPointer(Netz.InputCount + 1 - h)
+                Abgeschaltet = False
                 For j = 1 To Netz.OutputCount
                     If InpOptForm.IOFix(j, maxIndex) = 0 Then
                         If Netz.NNIOZuordnung(j, maxIndex) > 0 Then
                             InpOptForm.IOSwitchOffHistory(j, maxIndex) = SwitchOffStep
+                            Abgeschaltet = True
                         End If
                         Netz.NNIOZuordnung(j, maxIndex) = 0
                     End If
                 Next
+                If Abgeschaltet Then Count = Count + 1
             Next
         End If
         Netz = Nothing
