@@ -90,8 +90,8 @@ Partial Public Class MDIParent1
     Private Function ChangeCsvPat(ByRef FileName As String) As Boolean
         Dim textline As String
         Dim patfile As String
-        Dim reader As StreamReader
-        Dim writer As StreamWriter
+        Dim reader As StreamReader = Nothing
+        Dim writer As StreamWriter = Nothing
         Dim seperator As String
         Dim i As Integer
         Try
@@ -99,7 +99,6 @@ Partial Public Class MDIParent1
             ' The target is built from pathfile and appfile of the CSV plus ".pat". A StreamWriter
             ' on an existing path overwrites that file.
             patfile = pathfile(FileName) & "\" & appfile(FileName) & ".pat"
-            writer = New StreamWriter(patfile)
             ' The result is False before any check, so every early exit and the Catch report
             ' failure.
             ChangeCsvPat = False
@@ -116,9 +115,9 @@ Partial Public Class MDIParent1
             If seperator = "" Then
                 MsgBox(All_Labels(244, Language))
                 reader.Close()
-                writer.Close()
                 Exit Function
             End If
+            writer = New StreamWriter(patfile)
 
             i = 0
             ' The loop tests EndOfStream only after the first pass. For an empty file ReadLine
@@ -149,6 +148,8 @@ Partial Public Class MDIParent1
             FileName = patfile
             ChangeCsvPat = True
         Catch
+            If reader IsNot Nothing Then reader.Close()
+            If writer IsNot Nothing Then writer.Close()
             MsgBox(All_Labels(245, Language))
         End Try
     End Function
@@ -220,18 +221,19 @@ Partial Public Class MDIParent1
     End Sub
 
     Private Sub AnalyseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnalyseToolStripMenuItem.Click, AnalyseToolStripButton.Click
-        ' Any exception from the model is discarded, so a failed analysis shows no message from
-        ' this handler.
+        ' Any exception from the model is shown as a message by this handler.
         Try
             model1.Analyse()
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
     Private Sub LernparameterSetzenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LernparameterSetzenToolStripMenuItem.Click, LernParameterToolStripButton.Click
         Try
             model1.LernParameterSetzen()
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -452,7 +454,8 @@ Partial Public Class MDIParent1
     Private Sub KennungenDeaktivierenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KennungenDeaktivierenToolStripMenuItem.Click, KennungenToolStripButton.Click
         Try
             model1.kennungen()
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -513,10 +516,11 @@ Partial Public Class MDIParent1
                 ' Cancel leaves the net unsaved.
                 Exit Sub
             End If
-            ' Exceptions from the dialog and from saving land in the empty Catch, so a failed save
-            ' shows no message here.
+            ' Exceptions from the dialog and from saving land in the Catch, which shows the
+            ' message.
             model1.NetzSpeichernUnter(filename)
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
