@@ -249,17 +249,11 @@ Partial Public Class MDIParent1
         Dim dialog As New System.Windows.Forms.OpenFileDialog
         Dim fName As String
         Dim frm As Form
-        ' Children are closed here before the dialog, and again after a file is chosen.
-        For Each frm In Me.MdiChildren
-
-            frm.Close()
-
-        Next
-        CCFormCounter = 0
         dialog.Filter = "Usermodulefiles (*.mod)|*.mod|Alle Dateien (*.*)|*.*"
         If Language = 4 Then
             dialog.Filter = "User Module Files (*.mod)|*.mod|All Files (*.*)|*.*"
         End If
+        ' Children are closed only after a file is chosen.
         If dialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             fName = dialog.FileName
             For Each frm In Me.MdiChildren
@@ -421,7 +415,8 @@ Partial Public Class MDIParent1
             Else
                 MsgBox(All_Labels(159, Language) & DscFileName)
             End If
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -587,6 +582,7 @@ Partial Public Class MDIParent1
             .OrigPatFileName = model1.path & "\" & model1.applicationname & "_PCA.pat"
             If DataRecCreateForm.CreatePCAPatfile(.OrigPatFileName) = False Then
                 MsgBox(DataRecCreateForm.ErrorMessage)
+                DataRecCreateForm.Dispose()
                 Exit Sub
             End If
             .Show()
