@@ -204,6 +204,7 @@ Module MainModule
 
             FileClose(10)
         Catch ex As Exception
+            FileClose(10)
             MsgBox(ex.Message)
         End Try
     End Sub
@@ -551,14 +552,20 @@ Module MainModule
             DetermineDecSep = decsep
             ' Asks the user when the less frequent character exceeds 5% of the more frequent one.
             ' For example, 200 commas and 15 dots prompt, with the culture's separator as default.
-            ' Cancelling the prompt returns "".
+            ' A typed Dot or Comma is turned into its character; cancelling the prompt returns "".
             If minim > 0.05 * maxim And maxim > 0 Then
                 DetermineDecSep = InputBox("Decimal Separator couldn't be determined. Please specify Dot or Comma: ", "Decimal Separator in .pat-File", String.Format("{0:0.0}", 0)(1))
+                If String.Equals(DetermineDecSep.Trim(), "Comma", StringComparison.OrdinalIgnoreCase) Then
+                    DetermineDecSep = ","
+                ElseIf String.Equals(DetermineDecSep.Trim(), "Dot", StringComparison.OrdinalIgnoreCase) Then
+                    DetermineDecSep = "."
+                End If
             End If
             ' With no separator found, or on any exception (such as a missing file or a data-less
             ' file where Split meets Nothing), the culture's separator is returned.
             If maxim = 0 Then DetermineDecSep = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
         Catch
+            If myreader IsNot Nothing Then myreader.Close()
             DetermineDecSep = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
         End Try
     End Function
@@ -622,7 +629,7 @@ Module MainModule
         Dim index4, index5, index6 As Integer
         AppFile = ""
         Try
-            index5 = 1
+            index5 = InStr(1, filen.Replace("/", "\"), "\")
 
             Do While index5 > 0
                 index4 = index5
