@@ -188,6 +188,7 @@ Class NNToolMultiNet
             ' File number 10 is also used by MultiNetPrognoseInputfile, so the two must not run at
             ' the same time.
             FileOpen(nr, spfile, OpenMode.Output)
+            Try
             WriteLine(nr, alle_netze_count)                 'Anzahl der Netze
             For n = 1 To alle_netze_count
                 WriteLine(nr, alle_netze(n).path)         'Pfad
@@ -276,7 +277,9 @@ Class NNToolMultiNet
                     WriteLine(nr, ZielFuGew(n))
                 Next
             End If
-            FileClose(nr)
+            Finally
+                FileClose(nr)
+            End Try
             MultinetName = spfile
         End If
     End Sub
@@ -301,6 +304,7 @@ Class NNToolMultiNet
         nr = 100                   'File Nummer
 
         FileOpen(nr, spfile, OpenMode.Input)
+        Try
         Input(nr, alle_netze_count)
         ReDim alle_netze(alle_netze_count)
         ReDim alle_netze_typ(alle_netze_count)
@@ -476,7 +480,9 @@ Class NNToolMultiNet
                 Next
             End If
         End If
-        FileClose(nr)
+        Finally
+            FileClose(nr)
+        End Try
         ' Must follow loading of all nets, as it sizes buffers from their counts.
         MultinetInit()
         MultinetName = spfile
@@ -518,13 +524,13 @@ Class NNToolMultiNet
         flen = Len(string1)
         If flen > maxlen Then maxlen = flen
         'Spalten zählen und Spaltennamen lesen
-        spaltencount = 1
+        spaltencount = 0
         anzahlspalten = 0
         ' The count is semicolons plus one: three semicolons give four columns.
-        Do While spaltencount > 0
+        Do
             spaltencount = InStr(spaltencount + 1, string1, ";")
             anzahlspalten = anzahlspalten + 1
-        Loop
+        Loop While spaltencount > 0
         If anzahlspalten > j Then j = anzahlspalten
         j = j - 1
         MNInputFileSpaltenCount = j + 1
@@ -583,6 +589,7 @@ Class NNToolMultiNet
         Exit Sub
 
 AnalErr:
+        FileClose(200)
         MsgBox(All_Labels(3704, Language))
     End Sub
     Public ReadOnly Property NetCounts() As Integer          'Anzahl der loaded Netze
@@ -1305,7 +1312,7 @@ AnalErr:
     Private Function appfile(ByRef filen As String) As String
         Dim instring As Integer
         Dim x As Integer
-        instring = 1
+        instring = InStr(1, filen.Replace("/", "\"), "\")
         Do While instring > 0
             x = instring
             instring = InStr(instring + 1, filen.Replace("/", "\"), "\")
@@ -1323,7 +1330,7 @@ AnalErr:
     Private Function AppFileExtension(ByRef filen As String) As String
         Dim instring As Integer
         Dim x As Integer
-        instring = 1
+        instring = InStr(1, filen.Replace("/", "\"), "\")
         Do While instring > 0
             x = instring
             instring = InStr(instring + 1, filen.Replace("/", "\"), "\")
@@ -2023,6 +2030,7 @@ errrr:
         Exit Sub
 
 AnalErr:
+        FileClose(200)
         MsgBox(All_Labels(3711, Language))
     End Sub
 
@@ -2301,7 +2309,10 @@ RegErr:
             ' An output whose AllOutputMax equals AllOutputMin gives a zero divisor, and the
             ' Double division then yields Infinity or NaN instead of raising.
             zwischen = Me.AllOutputMax(regelz) - Me.AllOutputMin(regelz)       'Max Min differenz
-            y = CDbl(yout(regelz)) + CDbl(yOffSetComp(regelz)) - zielw
+            Dim offidx As Integer
+            offidx = regelz - (AllOutputCounts - NetOutputCounts(alle_netze_count))   'Index im Output des letzten Netzes
+            y = CDbl(yout(regelz)) - zielw
+            If offidx >= 1 And offidx <= NetOutputCounts(alle_netze_count) Then y = y + CDbl(yOffSetComp(offidx))
             ' SollwertTyp 1 drops deviations where output plus offset lies below the setpoint, and
             ' type 3 drops those above it. Any other type counts both sides.
             If y < 0 And SollwertTyp(i) = 1 Then y = 0     'Sollwert als Untergrenze
@@ -2667,13 +2678,16 @@ RegErr:
 
             j = MNInputFileSpaltentyp(n)          'Spaltenzuordnung des reg Files zum Inputfile
             muinputparameter = 0
+            Dim clnetz As Integer
+            clnetz = 1
             If j > 0 Then muinputparameter = MultiInpzuord(1, j)   'Inputparameter des Inputnetzes
             If j < 0 Then muinputparameter = Me.MultiOutzuord(alle_netze_count, -j)   'Outputparameter des Ausgangsnetzes
+            If j < 0 Then clnetz = alle_netze_count
 
             ' Or does not short-circuit, so MultiClnum is called for every column, with parameter
             ' 0 for columns of type 0. For symbolic parameters any non-empty entry passes, numeric
             ' or not.
-            If IsNumeric(xr(n)) Or MNInputFileSpaltentyp(n) = 0 Or (MultiClnum(1, muinputparameter) > 0 And xr(n) <> "") Then      'Wert gültig
+            If IsNumeric(xr(n)) Or MNInputFileSpaltentyp(n) = 0 Or (MultiClnum(clnetz, muinputparameter) > 0 And xr(n) <> "") Then      'Wert gültig
                 Reg(1, n) = xr(n)                                            'Registerzeile überschrieben
             Else
                 MNErrorcode = -10000 - n                             'ungültiger Wert in Spalte n
@@ -2761,8 +2775,10 @@ RegErr:
         inputanz = NetInputCounts(InputNetIndex)
         outputanz = NetOutputCounts(NetCounts)
 
+        Dim outputessen As Integer
+        outputessen = AllOutputCounts - outputanz      'Outputs vor dem Ausgangsnetz
         ReDim xin(inputanz)
-        ReDim yout(outputanz)
+        ReDim yout(AllOutputCounts)
 
         For n = 1 To inputanz                         'get actual iputs
             yw = RegInpzuord(n)                       'Register Inputfile Parameterzuord
@@ -2779,7 +2795,7 @@ RegErr:
             m = MultiClnum(alle_netze_count, yw)         'Classnummer
             If m = 0 Then
                 incn = 0
-                If yOutTargetVector(n) <> "" Then incn = CDbl(yOutTargetVector(n)) - CDbl(yout(n)) 'Average Offset
+                If yOutTargetVector(n) <> "" Then incn = CDbl(yOutTargetVector(n)) - CDbl(yout(n + outputessen)) 'Average Offset
                 Me.yOffSetComp(n) = OffSetAlpha * incn + (1 - OffSetAlpha) * CDbl(yOffSetComp(n))
             End If
         Next
