@@ -78,7 +78,7 @@ Partial Public Class NNToolNet
         Dim itmp, configZaehl, nzae As Integer
         Dim antreps As Integer ' Anzahl der Testsätze
         Dim rstr As String
-        Dim rstream As IO.StreamReader
+        Dim rstream As IO.StreamReader = Nothing
         Dim ConfigSaetze As Integer
         ' For crossval stuff
         Dim i, j, tmpValuesCount, tmpValsPerSet, tmpValsRest As Integer
@@ -191,6 +191,8 @@ Partial Public Class NNToolNet
         Catch ex As Exception
             ' Any failure leaves the result False and the message in errmes.
             errmes = ex.Message
+        Finally
+            If rstream IsNot Nothing Then rstream.Close()
         End Try
 
     End Function
