@@ -31,6 +31,7 @@ Partial Public Class NNToolNet
     PF.Text = All_Labels(3804, Language)
 
     FileOpen(10, PatFile, OpenMode.Input)
+    Try
 
     ' Skips the namenzeile header lines, so row 1 of a holds the first data line.
     For j = 1 To namenzeile
@@ -38,7 +39,7 @@ Partial Public Class NNToolNet
     Next j
 
     ' When the file's separator matches the current culture's, fields are kept as they are,
-    ' because Analyse parses them with CSng under the current culture. Otherwise numeric fields
+    ' because Analyse parses them with CDbl under the current culture. Otherwise numeric fields
     ' are parsed with the file's culture and rewritten with ToString in the current one.
     If lokdezsep = PatFileDecimalSeparator Then
       k = 0
@@ -153,6 +154,10 @@ Partial Public Class NNToolNet
       Next j
     End If
     FileClose(10)
+    Catch
+      FileClose(10)
+      Throw
+    End Try
 
     SetProgress(100)
   End Sub
@@ -161,7 +166,7 @@ Partial Public Class NNToolNet
   Public Sub Analyse()
     Dim colnumber, i, n, k As Integer
     Dim inh As String
-    Dim wert As Single
+    Dim wert As Double
     Dim minwert, maxwert, mittelwert, stdabwwert, med As Double
     Dim Attributsatz(datages) As String
     Dim Cl(datages) As String
@@ -232,7 +237,7 @@ Partial Public Class NNToolNet
         For n = 1 To datages
           inh = a(n, colnumber)
           If inh <> "" Then
-            wert = CSng(inh)
+            wert = CDbl(inh)
             k = k + 1
             dat(k) = wert
           End If
