@@ -162,7 +162,7 @@ fehler:
                     ' Interleaved split: every Testsetanteil-th usable record becomes test, e.g.
                     ' with 5 the 5th, 10th, 15th.
                     If schrittzus = 0 Then
-                        If Testsetanteil = 0 Then Testsetanteil = 5
+                        If Testsetanteil < 2 Then Testsetanteil = 5
                         If verfuegbar(oanz) Mod Testsetanteil = 0 Then lerntestmatrix(na, oanz) = 2 'rem *** 2=Testdatensatz
                     End If
                 End If
@@ -369,7 +369,7 @@ fehler:
             FileClose(10)
         Catch ex As Exception
             MsgBox(ex.Message)
-            Exit Sub
+            Throw
         End Try
 
         rausschreiben_dsc()
