@@ -5,7 +5,7 @@ Partial Public Class NNToolNet
 	''' <summary>
 	''' Every field is written in exactly the order Load_dsc reads it back. Inserting, moving or
 	''' dropping one line shifts all later values, and the loader cannot detect that. Any error
-	''' jumps to the close and leaves a partly written file.
+	''' jumps to the close, leaves a partly written file and is passed on to the caller.
 	''' </summary>
 	Friend Sub rausschreiben_dsc()
 		On Error GoTo rausschreiben_dscError
@@ -170,7 +170,9 @@ Partial Public Class NNToolNet
 			PrintLine(10, MultiThreading)
 		End If
 rausschreiben_dscError: 
+		Dim fehler As Exception = Err.GetException()
 		FileClose(10)
+		If fehler IsNot Nothing Then Throw fehler
 	End Sub
 
 	''' <summary>
@@ -178,7 +180,9 @@ rausschreiben_dscError:
 	''' schrittzus) that the next steps use to size their arrays.
 	''' </summary>
 	Private Sub Netz_ladenS()
+		ladefehlerdsc = 0
 		Load_dsc()
+		If ladefehlerdsc = 1 Then Exit Sub
 
 		Setdata()
 
@@ -348,6 +352,7 @@ rausschreiben_dscError:
 		ReDim errbest(l)
 		ReDim lsanz(l)
 		ReDim tsanz(l)
+		If Not EOF(7) Then
 		For j = 1 To paramsges
 			Input(7, transformtype(j))
 		Next 
@@ -410,6 +415,7 @@ rausschreiben_dscError:
 				Input(7, MultiThreading)
 			End If
 		End If
+		End If
 		FileClose(7)
 
 		Catch
@@ -430,6 +436,7 @@ rausschreiben_dscError:
 			CorrectExe = False
 		Else
 			FileOpen(10, filename, OpenMode.Input)
+			Try
 			Dim p As Integer
 			Dim j As Integer
 			Dim i As Integer
@@ -472,7 +479,9 @@ rausschreiben_dscError:
 				Next 
 			End If
 
+			Finally
 			FileClose(10)
+			End Try
 		End If
 	End Sub
 
