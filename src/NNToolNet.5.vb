@@ -265,6 +265,7 @@ Partial Public Class NNToolNet
             If schrittzus = 3 And crossval_testset = 1 Then
                 filename = path & "\" & applicationname & ".cvt"
                 FileOpen(10, filename, OpenMode.Input)
+                Try
                 ReDim crossval_test_output(datages, l)
                 knoten = 0
                 For ix = 1 To outanz
@@ -317,7 +318,9 @@ Partial Public Class NNToolNet
                         Next
                     End If
                 Next
-                FileClose(10)
+                Finally
+                    FileClose(10)
+                End Try
             End If
 
             datages_gew = 0
@@ -512,6 +515,7 @@ Partial Public Class NNToolNet
     End Function
 
     Public Sub Load_net()
+        NetzGeladen = False
         ladefehlerdsc = 0
         ladefehlerwgt = 0
         filename = path & "\" & applicationname & ".dsc"
@@ -630,6 +634,7 @@ Partial Public Class NNToolNet
 L0:
         errmes = MainModule.All_Labels(3808, MainModule.Language)
         ladefehlerwgt = 1
+        FileClose(7)
     End Sub
 
     ''' <summary>
