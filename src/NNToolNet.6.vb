@@ -60,6 +60,7 @@ Partial Public Class NNToolNet
                     Next h
 
                     setinput(inputs, inpvekt)
+                    If Not CorrectExe Then Exit Sub
                     xscale(inpvekt, xs)
                     Propagate(xs, ys)
                     yrescale(ys, outvekt)
@@ -117,6 +118,7 @@ Partial Public Class NNToolNet
                     Next h
 
                     setinput(inputs, inpvekt)
+                    If Not CorrectExe Then Exit Sub
                     xscale(inpvekt, xs)
                     Propagate(xs, ys)
                     yrescale(ys, outvekt)
@@ -199,6 +201,7 @@ Partial Public Class NNToolNet
                     Next h
 
                     setinput(inputs, inpvekt)
+                    If Not CorrectExe Then Exit Sub
                     xscale(inpvekt, xs)
                     Propagate(xs, ys)
                     yrescale(ys, outvekt)
@@ -245,6 +248,7 @@ Partial Public Class NNToolNet
             ' lerntestmatrix > 0, in record order. Any other layout shifts every later value.
             filename = path + "\" + applicationname + ".cvt"
             FileOpen(10, filename, OpenMode.Input)
+            Try
             ReDim crossval_test_output(datages, l)
             k = 0
             For h = 1 To outanz
@@ -299,7 +303,9 @@ Partial Public Class NNToolNet
                     Next n
                 End If
             Next h
+            Finally
             FileClose(10)
+            End Try
         End If
 
         datages_gew = 0
@@ -332,7 +338,7 @@ Partial Public Class NNToolNet
                 If ample(h) > 0 Then relerr(h) = relerr(h) / ample(h) Else relerr(h) = -100
                 ' This is the mean absolute error as a percentage of the output's data range.
                 ' Example: a mean error of 2 on a range of 10 to 60 gives 4.
-                relerr(h) = 100 * relerr(h) / (max(outzuord(h)) - min(outzuord(h)))
+                If ample(h) > 0 Then relerr(h) = 100 * relerr(h) / (max(outzuord(h)) - min(outzuord(h)))
                 c = relerr(h)
                 If lt = "T" Then relerrtest(h) = relerr(h)
             Else
@@ -808,6 +814,7 @@ fehler:
             ' and the function returns False.
             CalcInfluencesF = CorrectExe
         Catch ex As Exception
+            FileClose(10)
             MsgBox(ex.Message)
 
         End Try
