@@ -370,6 +370,7 @@ Partial Public Class NNToolNet
                 cmaxind(dynparnr) = clmaxindex(i)
                 sptemp(dynparnr) = spaltenptr(i)
                 dptemp(dynparnr) = delayptr(i)
+                deltemp(dynparnr) = delayval(i)
                 medtemp(dynparnr) = median(i)
                 traftemp(dynparnr) = transformtype(i)
             End If
@@ -394,6 +395,7 @@ Partial Public Class NNToolNet
                         medtemp(dynparnr) = median(i)
                         traftemp(dynparnr) = transformtype(i)
                         dptemp(dynparnr) = delayptr(i) - k
+                        deltemp(dynparnr) = delayval(i)
                         If k = 0 Then
                             namtemp(dynparnr) = namen(i)
                         Else
@@ -421,7 +423,7 @@ Partial Public Class NNToolNet
             clmaxindex(i) = cmaxind(i)
             spaltenptr(i) = sptemp(i)
             delayptr(i) = dptemp(i)
-            ' deltemp is never assigned, so every delayval becomes 0 here.
+            ' deltemp carries each entry's real delay value over.
             delayval(i) = deltemp(i)
             median(i) = medtemp(i)
             transformtype(i) = traftemp(i)
@@ -438,7 +440,8 @@ Partial Public Class NNToolNet
         Dim y, z As String
         Dim i, j, k, ir, dyn, k1, k2, delaymax As Integer
         Dim delaytreal, delayaltreal, delayaktreal As Double
-        Dim tp1, tp2, dydspeicher, dyd, yval, zval As Single
+        Dim tp1, tp2, dydspeicher, dyd As Single
+        Dim yval, zval As String
         Dim mindelt As Integer = 0 'falls kein delay
         Dim mindeltreal As Single = 0
         For i = 1 To paramsges
