@@ -155,10 +155,10 @@ Partial Public Class NNToolNet
             End If
             ' m1 is the offset into yresc: one slot per continuous output, clnum slots per class
             ' output.
-            If clnum(i) = 0 Then
+            If clnum(j) = 0 Then
                 m1 = m1 + 1
             Else
-                For k = 1 To clnum(i)
+                For k = 1 To clnum(j)
                     m1 = m1 + 1
                 Next
             End If
@@ -408,7 +408,7 @@ Partial Public Class NNToolNet
                     End If
                     ' Mean absolute error as a percentage of the output range, e.g. mean error 2
                     ' on a range of 0..50 gives 4.
-                    ValiSetRelErr(j) = 100 * ValiSetRelErr(j) / (max(outzuord(j)) - min(outzuord(j)))
+                    If ValiSetCount(j) > 0 Then ValiSetRelErr(j) = 100 * ValiSetRelErr(j) / (max(outzuord(j)) - min(outzuord(j)))
                 Else
                     If ValiSetCount(j) > 0 Then
                         ValiSetKorr(j) = ValiSetKorr(j) / ValiSetCount(j)
