@@ -357,6 +357,7 @@ Public Class NNUserModule
 
         UserModuleGeladen = True
 error_label:
+        If Not UserModuleGeladen Then FileClose(1)
     End Sub
     Sub nnfunction(ByRef xin() As String, ByRef yout() As String)
         Dim i As Integer
