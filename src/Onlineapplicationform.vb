@@ -505,7 +505,7 @@ lbError2:
             TextBox10.Text = MNA.NNCSerrcounter
             TextBox10.BackColor = Color.LightGreen
             If MNA.NNCSerrcounter < 0 Then
-                TextBox10.BackColor = Color.LightGreen
+                TextBox10.BackColor = Color.Red
 
             End If
             ' -4242 is the stop marker from NextRecord1. In that case the number of the last
@@ -635,9 +635,9 @@ lbError2:
             If IsNumeric(TextBox17.Text) Then gewicht = CDbl(TextBox17.Text)
             If gewicht < 0 Then gewicht = 0.0
             If sollwerttyp < 1 Then sollwerttyp = 2
-            outind = .MultiOutzuord(1, outputgr)
+            outind = .MultiOutzuord(.NetCounts, outputgr)
             ' Wenn Ausgabe Klassifikationsgröße
-            If .MultiClnum(1, outind) > 0 Then
+            If .MultiClnum(.NetCounts, outind) > 0 Then
                 MsgBox(All_Labels(4048, Language))
                 Exit Sub
             End If
@@ -766,10 +766,10 @@ lbError2:
             .StellGrMin(i) = CDbl(TextBox1.Text)
             .StellGrMax(i) = CDbl(TextBox15.Text)
         End With
+        StellGroessenAusgabe()
         If inp < MNA.NetInputCounts(1) Then
             ComboBox4.SelectedIndex = inp
         End If
-        StellGroessenAusgabe()
     End Sub
 
     Private Sub Button21_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button21.Click
@@ -1620,7 +1620,7 @@ lbError2:
             Dim outcolindex As Integer
             Dim regzuord As Integer
             regzuord = MNA.RegelgroesseZuord(index)
-            outcolindex = ActivePredictedVariableFileColumnIndex(regzuord)
+            outcolindex = PredictedVariableParameterIndex(regzuord)
             Return outcolindex
         End Get
     End Property
@@ -1670,7 +1670,7 @@ lbError2:
                 Shift = PredictedVariableShift(outzuord)
                 If Shift = ActualRecordShift - 1 Then aktindex += 1
                 If aktindex = index Then
-                    Return PredictedVariableParameterIndex(i)
+                    Return PredictedVariableParameterIndex(outzuord)
                 End If
             Next i
 
