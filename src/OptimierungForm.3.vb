@@ -557,8 +557,8 @@ Partial Public Class OptimierungForm
             ' Closing flushes the buffered text to disk.
             sw.Close()
 
-        Catch
-
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
