@@ -132,6 +132,7 @@ Public Class PatFilesVerkettenForm
                     Exit For
                 End If
             Next Zeile
+            If pos = 0 Then Exit Sub
 
             ' Later entries move down one slot before the array shrinks, so the list stays
             ' gap-free and in order.
@@ -144,24 +145,25 @@ Public Class PatFilesVerkettenForm
         Ausgabe()
     End Sub
     Private Sub CreateNewPatFile()
+        Dim fo As IO.StreamWriter = Nothing, FI As IO.StreamReader = Nothing
         Try
-            Dim fo As New IO.StreamWriter(TextBox1.Text)
+            fo = New IO.StreamWriter(TextBox1.Text)
             ' Cleared before writing, so a failed run leaves no file name to load.
             NewPatfileName = ""
             With fo
                 For Datei = 1 To PatFileCount
-                    Dim FI As New IO.StreamReader(AllPatFiles(Datei).FileName)
+                    FI = New IO.StreamReader(AllPatFiles(Datei).FileName)
                     Dim e As String, FirstLine As String
                     FirstLine = FI.ReadLine()
                     ' Only the first file's header is written; every later file's header line is
                     ' read and dropped, so all files should share the same columns.
                     If Datei = 1 Then .WriteLine(FirstLine)
-                    Do
+                    Do While Not FI.EndOfStream
 
                         e = FI.ReadLine()
                         .WriteLine(e)
 
-                    Loop Until FI.EndOfStream
+                    Loop
                     FI.Close()
 
                 Next Datei
@@ -171,6 +173,8 @@ Public Class PatFilesVerkettenForm
             NewPatfileName = TextBox1.Text
             Button4.Enabled = True
         Catch
+            If FI IsNot Nothing Then FI.Close()
+            If fo IsNot Nothing Then fo.Close()
             MsgBox(All_Labels(3972, Language))
         End Try
     End Sub
