@@ -185,19 +185,6 @@ Public Class ScatterPlotForm
                 If YP(i) > YO Then YO = YP(i)
             Next
 
-            ' A flat range would make XTrafo divide by zero, so it is widened. For example XU = 5
-            ' gives XO = 6, and XU = -5 gives XO = -4, which still lies above XU.
-            If XU = XO Then
-                If XU = 0 Then XO = 1
-                If XU > 0 Then XO = 1.2 * XU
-                If XU < 0 Then XO = 0.8 * XU
-            End If
-            If YU = YO Then
-                If YU = 0 Then YO = 1
-                If YU > 0 Then YO = 1.2 * YU
-                If YU < 0 Then YO = 0.8 * YU
-            End If
-
             ' The zoom corners are sorted, so dragging in any direction yields XU <= XO and YU <=
             ' YO.
             If ZoomOption = True Then
@@ -209,6 +196,19 @@ Public Class ScatterPlotForm
                 If Y1Zoom < YU Then YU = Y1Zoom
                 YO = Y1Zoom
                 If Y0Zoom > YO Then YO = Y0Zoom
+            End If
+
+            ' A flat range would make XTrafo divide by zero, so it is widened. For example XU = 5
+            ' gives XO = 6, and XU = -5 gives XO = -4, which still lies above XU.
+            If XU = XO Then
+                If XU = 0 Then XO = 1
+                If XU > 0 Then XO = 1.2 * XU
+                If XU < 0 Then XO = 0.8 * XU
+            End If
+            If YU = YO Then
+                If YU = 0 Then YO = 1
+                If YU > 0 Then YO = 1.2 * YU
+                If YU < 0 Then YO = 0.8 * YU
             End If
 
 
@@ -454,6 +454,9 @@ Public Class ScatterPlotForm
         End If
         ' MouseButton is cleared after every paint, so it holds the last button only until the
         ' next redraw.
+        Farbe.Dispose()
+        AxisFarbe.Dispose()
+        GreenPen.Dispose()
         MouseButton = 0
         countest = countest + 1
     End Sub
@@ -603,6 +606,8 @@ Public Class ScatterPlotForm
             MouseY = YReTrafo(yPosition)
             MouseButton = 1
             InfoOption = True
+            xText = MouseX
+            yText = MouseY
             TextBox1.Text = CStr(xText)
             TextBox2.Text = CStr(yText)
             MouseLeftClickCount += 1
@@ -739,6 +744,17 @@ Public Class ScatterPlotForm
                 If Y1Zoom < YU Then YU = Y1Zoom
                 YO = Y1Zoom
                 If Y0Zoom > YO Then YO = Y0Zoom
+            End If
+
+            If XU = XO Then
+                If XU = 0 Then XO = 1
+                If XU > 0 Then XO = 1.2 * XU
+                If XU < 0 Then XO = 0.8 * XU
+            End If
+            If YU = YO Then
+                If YU = 0 Then YO = 1
+                If YU > 0 Then YO = 1.2 * YU
+                If YU < 0 Then YO = 0.8 * YU
             End If
 
 
@@ -891,6 +907,7 @@ Public Class ScatterPlotForm
         YPoint = 5
         Gr2.DrawString(DiagramTitle, Titlefnt, Brushes.Black, XPoint - 20, YPoint)
 
+        Gr2.Dispose()
         Return Bm
 
     End Function
