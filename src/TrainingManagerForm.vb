@@ -89,10 +89,10 @@ Public Class TrainingManagerForm
         'level-1 multithreaded training:
         If model1.Netz1.OutputNodeCount > MaxThreads Then
             WorkFinished = False
+            TrainMode = 1
             Monitor_Tr = New Thread(AddressOf RunMonitor)
             Monitor_Tr.IsBackground = True
             Monitor_Tr.Start()
-            TrainMode = 1
             SetAnz = (model1.Netz1.OutputNodeCount) \ MaxThreads
             SetRemainder = (model1.Netz1.OutputNodeCount) Mod MaxThreads
             For A = 1 To MaxThreads
@@ -622,7 +622,7 @@ TestStart:
                 For A = 1 To .OutputNodeCount
                     TotalCompleted += Completed(A)
                 Next
-                ProgressBar1.Value = 100 * TotalCompleted
+                ProgressBar1.Value = 100 * TotalCompleted / .OutputNodeCount
             End With
         Catch ex As Exception
         End Try
