@@ -33,7 +33,7 @@ Partial Public Class ValidationForm
         ValiFile = filename
         Call LoadFile()
         Call PrognoseValidationSet()
-        Call ValidationResultsAusgabe()
+        If ValiL Then Call ValidationResultsAusgabe()
         ' Set after SetLabels so that the file name is appended to the translated title.
         Me.Text = Me.Text & " - " & filename
     End Sub
@@ -88,6 +88,7 @@ Partial Public Class ValidationForm
             netz1 = Nothing
 
         Catch
+            StReader.Close()
             MsgBox(All_Labels(949, Language))
         End Try
 
@@ -165,9 +166,9 @@ Partial Public Class ValidationForm
             For j = 1 To netz1.NNParamsges
                 ' Each parameter j takes file column spaltenptr(j), shifted by its delay. With
                 ' delayptr(j) = -2, rows 1 and 2 get "" and row 3 reads file row 1. An index past
-                ' DataCount throws, and the empty Catch in LoadFile swallows it.
+                ' DataCount also gives "".
                 i = row + netz1.delayptr(j)
-                If i < 1 Then
+                If i < 1 Or i > DataCount Then
                     TempString = ""
                 Else
                     TempString = speicher(i, netz1.spaltenptr(j))
