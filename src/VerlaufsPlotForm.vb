@@ -310,6 +310,7 @@ Public Class VerlaufsPlotForm
             Gr.DrawLines(Pen, P)
             Dim BrushX As New SolidBrush(Pen.Color)
             Gr.DrawString(iLineNames(i), fnt, BrushX, TX + 20, TY - 10)
+            BrushX.Dispose()
         Next i
         '
         'Übergabe
@@ -358,6 +359,9 @@ Public Class VerlaufsPlotForm
         '
 L0:
         ' This is reached after a full paint and after an error alike.
+        If Pen IsNot Nothing Then Pen.Dispose()
+        If RPen IsNot Nothing Then RPen.Dispose()
+        If DPen IsNot Nothing Then DPen.Dispose()
         MouseButton = 0
         HScrollBarMoveOption = False
         countest += 1
@@ -398,6 +402,10 @@ L0:
         Dim order, Stepsize, optstep As Double
         '
         sizer = xo - xu
+        If sizer = 0 Then
+            xo = xu + Math.Max(Math.Abs(xu), 1)
+            sizer = xo - xu
+        End If
         ' Example: data from 3 to 47 gives sizer 44, order 1.64 and Stepsize 10, so the range
         ' becomes 0..50 with 5 ticks. For a span of 1.5 the step drops to 0.5.
         order = Math.Log10(sizer)
@@ -497,6 +505,7 @@ L0:
         End If
 
 
+        If Bm IsNot Nothing Then Bm.Dispose()
         GenerateBitmap()
         Clipboard.SetDataObject(Bm)
 
@@ -675,6 +684,7 @@ L0:
         '
         'Übergabe
 
+        Gr.Dispose()
         Return Bm
     End Function
 
@@ -688,10 +698,10 @@ L0:
 
     Private Sub HScrollBar1_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles HScrollBar1.Scroll
         ' This is the inverse of the mapping in the paint: Value 200 of 1000 over 500 points gives
-        ' a start of 101. The end is the window width added to the von of the last paint, here 100
+        ' a start of 101. The end is the window width added to the new start, here 100
         ' + 101 - 1 = 200.
         X0Zoom = HScrollBar1.Value * iPointsCount / 1000 + 1
-        X1Zoom = HScrollBar1.LargeChange * iPointsCount / 1000 + von - 1
+        X1Zoom = HScrollBar1.LargeChange * iPointsCount / 1000 + X0Zoom - 1
         HScrollBarMoveOption = True
         PictureBox1.Refresh()
     End Sub
