@@ -827,7 +827,7 @@ Partial Public Class VersuchsPlanungForm
                 KostenGewichtung = CDbl(TextBox21.Text)
             End If
 
-            ' Any exception here or below, such as non-numeric cost fields, ends the save without
+            ' Any exception here or below, such as non-numeric cost fields, ends the save with
             ' a message.
             VorschlaegeCount = CInt(TextBox3.Text)
 
@@ -841,7 +841,7 @@ Partial Public Class VersuchsPlanungForm
             ' line, then five lines per input and the experiment count. Next come the target count
             ' and four lines per target. Seven setting lines finish the file. The input count is
             ' not stored.
-            Dim outfile As New System.IO.StreamWriter(pln_name)
+            Using outfile As New System.IO.StreamWriter(pln_name)
             outfile.WriteLine("NNTool_2007_Vpln")
             For i = 1 To model1.Netz1.InputCount
                 outfile.WriteLine(RezepturStatus(i))
@@ -868,7 +868,9 @@ Partial Public Class VersuchsPlanungForm
             outfile.WriteLine(KostenGewichtung)
             outfile.WriteLine(SollKosten)
             outfile.Close()
-        Catch
+            End Using
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -890,7 +892,7 @@ Partial Public Class VersuchsPlanungForm
             Dim tempstr As String
             ' Lines are read positionally. A file from a model with a different input count shifts
             ' every later field.
-            Dim infile As New System.IO.StreamReader(pln_name)
+            Using infile As New System.IO.StreamReader(pln_name)
 
             line = infile.ReadLine
             If line <> "NNTool_2007_Vpln" Then
@@ -913,7 +915,7 @@ Partial Public Class VersuchsPlanungForm
 
             tempstr = infile.ReadLine
             ' Overwritten when ScanAusgabe below recomputes the count from the loaded steps.
-            VersucheCount = CInt(tempstr)
+            VersucheCount = CDbl(tempstr)
             tempstr = infile.ReadLine
             TargetCount = CInt(tempstr)
             ' A plain ReDim drops the old targets. Index 0 stays unused.
@@ -942,6 +944,7 @@ Partial Public Class VersuchsPlanungForm
             tempstr = infile.ReadLine
             SollKosten = CDbl(tempstr)
             infile.Close()
+            End Using
             ' Every field is loaded before any display routine runs, so the grids always show one
             ' consistent plan.
             UebersichtAusgabe()
@@ -1154,6 +1157,7 @@ Partial Public Class VersuchsPlanungForm
                     vpnr = i + 1
                 End If
             Next
+            If vpnr = 0 Then Exit Sub
             For i = 1 To NIn
                 ' The inputs sit in plan columns 3..NIn+2, after the two leading plan columns.
                 vpinp(i) = CStr(Versuchsplan(vpnr, i + 2))
