@@ -351,7 +351,7 @@ Partial Public Class NNToolNet
         Dim i, j, h, k As Integer        ' Returns the filename from a full filnames
         appfile = ""
         Try
-            h = 1
+            h = InStr(Replace(filen, "/", "\"), "\")
             While h > 0
                 i = h
                 h = InStr(h + 1, Replace(filen, "/", "\"), "\", CompareMethod.Binary)
