@@ -33,6 +33,8 @@ Public Class DataRecTests
     Public Sub PcaOfTheCorrelationMatrixSortsEigenvaluesAndReconstructsAMissingValue()
         Dim DR As New DataRec()
         Dim Pat As String = WritePatFile()
+        ' An empty last line is no record.
+        File.AppendAllText(Pat, vbLf)
         DR.Path = PathFile(Pat)
         DR.Application = "pca"
         Assert.True(DR.OpenPatfile(Pat), DR.ErrorMessage)

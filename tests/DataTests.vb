@@ -17,6 +17,14 @@ Public Class DataTests
         Assert.Equal("P0001", DBForm.DGV1.Rows(0).Cells(1).Value)
         Assert.True(mdi.AnalyseToolStripMenuItem.Enabled)
         Assert.False(mdi.ParameterSetzenToolStripMenuItem.Enabled)
+
+        ' A CSV file is turned into a .pat file of its name; cancelling the separator prompt keeps
+        ' the one that is there.
+        Dim Vorher As String = File.ReadAllText(model1.PatFile)
+        Dim Csv As String = Path.ChangeExtension(model1.PatFile, "csv")
+        File.WriteAllText(Csv, "a,b" & vbLf & "1,2")
+        Meldungen(Sub() Dateiwahl(Csv, Sub() Eingabe(Nothing, Sub() mdi.OpenToolStripMenuItem.PerformClick())))
+        Assert.Equal(Vorher, File.ReadAllText(model1.PatFile))
     End Sub
 
     <Fact>

@@ -53,14 +53,18 @@ Public Class DataToolsTests
         Dim Erste As String = Beispiel()
         Dim Zweite As String = Path.Combine(Path.GetDirectoryName(Erste), "zwei.pat")
         File.WriteAllLines(Zweite, Zeilen(Erste).Take(11))
+        ' A file with its header alone adds no record.
+        Dim Leer As String = Path.Combine(Path.GetDirectoryName(Erste), "leer.pat")
+        File.WriteAllLines(Leer, Zeilen(Erste).Take(1))
         ' The menu entry stops at the licence check; this is the code behind it.
         model1.PatFilesVerketten()
         Dim Form As PatFilesVerkettenForm = Kind(Of PatFilesVerkettenForm)()
         Dateiwahl(Erste, Sub() Form.Button1.PerformClick())
+        Dateiwahl(Leer, Sub() Form.Button1.PerformClick())
         Dateiwahl(Zweite, Sub() Form.Button1.PerformClick())
         Assert.Equal("310", Form.TextBox2.Text)
         Assert.Contains(All_Labels(3971, Language), Meldungen(Sub() Form.Button3.PerformClick()).Single())
-        Form.Button4.PerformClick()
+        Assert.Empty(Meldungen(Sub() Form.Button4.PerformClick()))
         Assert.Equal(310, model1.Netz1.NNDatages)
         Assert.Equal(Zeilen(Zweite)(1).Split(";"c)(0), model1.Netz1.DataValue(301, 1))
     End Sub

@@ -106,11 +106,15 @@ Public Class NetsTests
             Select(Function(r) CInt(r.Cells(1).Value)).ToArray()
         Assert.Equal(Ausreisser, Gefunden)
 
+        ' The rows of a sorted grid mark their own entries.
+        Liste.DataGridView1.Sort(Liste.DataGridView1.Columns(1), System.ComponentModel.ListSortDirection.Descending)
         For Each Zeile As DataGridViewRow In Liste.DataGridView1.Rows
             Zeile.Selected = Gefunden.Contains(CInt(Zeile.Cells(1).Value))
         Next
         Liste.Button2.PerformClick()
         Assert.Equal("3", Liste.TextBox3.Text)
+        Assert.Equal(Ausreisser, Enumerable.Range(1, model1.Netz1.AusreisserListenLaenge).
+            Where(Function(k) model1.Netz1.AusreisserListe(k).Status > 0).Select(Function(k) CInt(model1.Netz1.AusreisserListe(k).SatzNr)).OrderBy(Function(k) k))
         Liste.DataGridView1.Rows(0).Selected = True
         Liste.Button3.PerformClick()
         Assert.Equal(If(Gefunden.Contains(CInt(Liste.DataGridView1.Rows(0).Cells(1).Value)), "2", "3"), Liste.TextBox3.Text)

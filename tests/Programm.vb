@@ -130,6 +130,29 @@ Module Programm
     End Sub
 
     ''' <summary>
+    ''' Runs the action and answers the input box it shows with the given text, or cancels it when
+    ''' the text is Nothing.
+    ''' </summary>
+    Public Sub Eingabe(ByVal Antwort As String, ByVal Aktion As Action)
+        Dim Uhr As New Timer With {.Interval = 300}
+        AddHandler Uhr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                     If f.GetType() Is GetType(Form) AndAlso f.Controls.OfType(Of Button).Any(Function(b) b.Text = "Cancel") Then
+                                         Uhr.Stop()
+                                         If Antwort IsNot Nothing Then f.Controls.OfType(Of TextBox).Single().Text = Antwort
+                                         f.Controls.OfType(Of Button).First(Function(b) b.Text = If(Antwort Is Nothing, "Cancel", "OK")).PerformClick()
+                                     End If
+                                 Next
+                             End Sub
+        Uhr.Start()
+        Try
+            Aktion()
+        Finally
+            Uhr.Stop()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' A user's click; Mono's PerformClick of a radio button raises no Click event.
     ''' </summary>
     Public Sub Klicken(ByVal Steuerelement As Control)
