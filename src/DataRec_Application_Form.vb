@@ -117,8 +117,8 @@ Public Class DataRec_Application_Form
 
             ' At last get the Columnpointer, points to actual value
             '-----------------------------------------------------------
-            Dim huhuh() As String
-            huhuh = LineString.Split(";")
+            Dim HeaderFields() As String
+            HeaderFields = LineString.Split(";")
 
             ReDim ColumnPointer(DR1.ParameterCount)
 
@@ -131,14 +131,14 @@ Public Class DataRec_Application_Form
                 ' repeated name stops initialisation and disables Continue.
                 ColumnPointer(j) = -1
 
-                Dim huhuJJ As Integer = 0
-                For jj = 0 To huhuh.GetUpperBound(0)
-                    If huhuh(jj) = aktlab Then
+                Dim NameCount As Integer = 0
+                For jj = 0 To HeaderFields.GetUpperBound(0)
+                    If HeaderFields(jj) = aktlab Then
                         ColumnPointer(j) = jj
-                        huhuJJ = huhuJJ + 1
+                        NameCount = NameCount + 1
                     End If
                 Next
-                If huhuJJ > 1 Then
+                If NameCount > 1 Then
                     MsgBox("Multiple occurence of column name:  " & aktlab)
                     sr.Close()
                     Button8.Enabled = False
@@ -776,7 +776,7 @@ Public Class DataRec_Application_Form
 
 
             Dim gg, total_records2 As Integer
-            Dim rec_per_thread, rec_residue, lastrec, currenttherad, globalcounter As Integer
+            Dim rec_per_thread, rec_residue, lastrec, firstrec, globalcounter As Integer
             Dim local_counter(), column_idx() As Integer
             Dim NumberLine As String
             Me.Cursor = Cursors.WaitCursor
@@ -830,7 +830,7 @@ Public Class DataRec_Application_Form
                     rec_per_thread = total_records2 \ AllEvalTrCount
                     rec_residue = total_records2 Mod AllEvalTrCount
 
-                    currenttherad = 1
+                    firstrec = 1
 
                     For z = 1 To AllEvalTrCount
                         AllEval(z) = New DREvalThread(z, Datei, testzeile, rec_per_thread)
@@ -839,15 +839,15 @@ Public Class DataRec_Application_Form
                             ' is FirstRecord + rec_per_thread rather than one less. Thread 1
                             ' covers 1..11, thread 2 covers 12..22 and thread 4 starts at 34.
                             If z <= rec_residue Then
-                                .FirstRecord = currenttherad
-                                lastrec = currenttherad + rec_per_thread
+                                .FirstRecord = firstrec
+                                lastrec = firstrec + rec_per_thread
                                 .LastRecord = lastrec
-                                currenttherad = lastrec + 1
+                                firstrec = lastrec + 1
                             Else
-                                .FirstRecord = currenttherad
-                                lastrec = currenttherad + rec_per_thread - 1
+                                .FirstRecord = firstrec
+                                lastrec = firstrec + rec_per_thread - 1
                                 .LastRecord = lastrec
-                                currenttherad = lastrec + 1
+                                firstrec = lastrec + 1
                             End If
                         End With
 
@@ -966,7 +966,7 @@ Public Class DataRec_Application_Form
                         ' Feld einrichten
                         Dim cellstrings() As String
                         Dim strline As String
-                        Dim xyz1, xyz As Integer
+                        Dim col As Integer
                         Dim sr_exp As StreamReader
                         sr_exp = New StreamReader(TextBox7.Text)
 
@@ -978,19 +978,19 @@ Public Class DataRec_Application_Form
                         ' reach Excel as numbers, while other cells stay strings.
                         Dim All_Data(RecordNumber, maxcol) As Object
                         Dim zelle2 As String
-                        For xyz1 = 0 To maxcol
-                            All_Data(0, xyz1) = cellstrings(xyz1)
+                        For col = 0 To maxcol
+                            All_Data(0, col) = cellstrings(col)
                         Next
 
                         For z = 1 To RecordNumber
                             cellstrings = sr_exp.ReadLine().Split(";")
-                            For xyz = 0 To maxcol
-                                zelle2 = cellstrings(xyz)
+                            For col = 0 To maxcol
+                                zelle2 = cellstrings(col)
 
                                 If IsNumeric(zelle2) Then
-                                    All_Data(z, xyz) = CDbl(zelle2)
+                                    All_Data(z, col) = CDbl(zelle2)
                                 Else
-                                    All_Data(z, xyz) = zelle2
+                                    All_Data(z, col) = zelle2
                                 End If
                             Next
 
