@@ -752,13 +752,13 @@ Public Class DataRec_Application_Form
         sr = New StreamReader(InputFile)
         myString = sr.ReadLine
 
-        Dim locco As Integer = 0
+        Dim records As Integer = 0
         Do
-            locco += 1
+            records += 1
             myString = sr.ReadLine()
 
         Loop Until sr.EndOfStream = True
-        CountRecords = locco
+        CountRecords = records
         sr.Close()
     End Function
 

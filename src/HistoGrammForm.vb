@@ -519,7 +519,6 @@ Fehler:
 
         Dim x, y, width, height, d1, h1 As Single
         Dim t As Single
-        Dim lall As Integer
         Dim s As String
         Dim sz As System.Drawing.SizeF
 

@@ -525,13 +525,13 @@ Partial Public Class MDIParent1
     End Sub
 
     Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
-        Dim irgendein As New InfoForm
+        Dim InfoFenster As New InfoForm
         ' The info window is parented to mdi and uses its icon. WindowState is set to Normal after
         ' Show.
-        irgendein.MdiParent = mdi
-        irgendein.Icon = mdi.Icon
-        irgendein.Show()
-        irgendein.WindowState = FormWindowState.Normal
+        InfoFenster.MdiParent = mdi
+        InfoFenster.Icon = mdi.Icon
+        InfoFenster.Show()
+        InfoFenster.WindowState = FormWindowState.Normal
     End Sub
 
 End Class

@@ -384,17 +384,17 @@ Partial Public Class NNToolNet
         'abssort=1 -> es wird entsprechend Beträgen der Feldelemente sortiert
         ReDim SortPointer(n)
         Dim i, j, h As Integer
-        Dim max, batz, anz(), s, wert As Single
+        Dim max, element, anz(), s, wert As Single
         ReDim anz(n)
         If abssort = 0 Then
             For j = 1 To n
                 max = -1E+38
                 For i = 1 To n
-                    batz = Feld(i)
-                    s = Math.Abs(batz)
-                    If batz > max Then
+                    element = Feld(i)
+                    s = Math.Abs(element)
+                    If element > max Then
                         h = i
-                        max = batz
+                        max = element
                     End If
                 Next i
                 SortPointer(j) = h

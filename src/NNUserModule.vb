@@ -294,16 +294,16 @@ Public Class NNUserModule
         FileClose(1)
     End Sub
     Function UMLoadF(ByVal filename As String) As Boolean
-        Dim somethingwentwrong As Boolean
+        Dim geladen As Boolean
 
         load(filename)
         If UserModuleGeladen Then
-            somethingwentwrong = True
+            geladen = True
         Else
-            somethingwentwrong = False
+            geladen = False
         End If
         ' The result equals UserModuleGeladen, which is True when the file was read completely.
-        UMLoadF = somethingwentwrong
+        UMLoadF = geladen
     End Function
     Sub load(ByRef filename As String)
         Dim i, j As Integer

@@ -1310,9 +1310,9 @@ lbError2:
     Public ReadOnly Property ControlError() As Double
         'Gibt den Bereguv prozentualen mittleren absoluten Fehler bezogen auf den mittleren Messwert aus
         Get
-            Dim duese As Double
-            duese = Format(MNA.Restabw, "0.000")
-            Return duese
+            Dim gerundet As Double
+            gerundet = Format(MNA.Restabw, "0.000")
+            Return gerundet
         End Get
     End Property
     Public ReadOnly Property Version() As Integer
