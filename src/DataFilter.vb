@@ -185,11 +185,13 @@ Public Class DataFilter
             s = dataflow.ReadLine
             i = 0
 
-            ' Counts data lines only, since the header was read above. A header-only file still
-            ' counts one line; the second pass then fails on a Nothing line and returns False.
+            ' Counts data lines only, since the header was read above, up to the last non-empty
+            ' one. A header-only file still counts one line; the second pass then fails on a
+            ' Nothing line and returns False.
+            j = 0
             Do
-                dataflow.ReadLine()
-                i = i + 1
+                j = j + 1
+                If dataflow.ReadLine() <> "" Or j = 1 Then i = j
             Loop Until dataflow.EndOfStream
 
             dataflow.Close()

@@ -753,10 +753,11 @@ Public Class DataRec_Application_Form
         myString = sr.ReadLine
 
         Dim records As Integer = 0
+        Dim lines As Integer = 0
         Do
-            records += 1
+            lines += 1
             myString = sr.ReadLine()
-
+            If myString <> "" Or lines = 1 Then records = lines
         Loop Until sr.EndOfStream = True
         CountRecords = records
         sr.Close()

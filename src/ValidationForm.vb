@@ -52,11 +52,12 @@ Partial Public Class ValidationForm
         Try
             DataCount = 0
 
-            ' Counts every line, header included. The header is subtracted afterwards. An empty
-            ' file therefore gives DataCount 0, and no rows are read.
+            ' Counts the lines up to the last non-empty one, header included, so empty last lines
+            ' are no records. The header is subtracted afterwards. An empty file therefore gives
+            ' DataCount 0, and no rows are read.
             Do
-                StReader.ReadLine()
-                DataCount += 1
+                row += 1
+                If StReader.ReadLine() <> "" Or row = 1 Then DataCount = row
             Loop Until StReader.EndOfStream
 
             StReader.Close()
