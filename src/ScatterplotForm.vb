@@ -907,6 +907,9 @@ Public Class ScatterPlotForm
         YPoint = 5
         Gr2.DrawString(DiagramTitle, Titlefnt, Brushes.Black, XPoint - 20, YPoint)
 
+        Farbe.Dispose()
+        AxisFarbe.Dispose()
+        GreenPen.Dispose()
         Gr2.Dispose()
         Return Bm
 

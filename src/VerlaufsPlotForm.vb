@@ -680,10 +680,14 @@ L0:
             Gr.DrawLines(Pen, P)
             Dim BrushX As New SolidBrush(Pen.Color)
             Gr.DrawString(iLineNames(i), fnt, BrushX, TX + 20, TY - 10)
+            BrushX.Dispose()
         Next i
         '
         'Übergabe
 
+        Pen.Dispose()
+        RPen.Dispose()
+        DPen.Dispose()
         Gr.Dispose()
         Return Bm
     End Function
