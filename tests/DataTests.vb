@@ -23,7 +23,7 @@ Public Class DataTests
         Dim Vorher As String = File.ReadAllText(model1.PatFile)
         Dim Csv As String = Path.ChangeExtension(model1.PatFile, "csv")
         File.WriteAllText(Csv, "a,b" & vbLf & "1,2")
-        Meldungen(Sub() Dateiwahl(Csv, Sub() Eingabe(Nothing, Sub() mdi.OpenToolStripMenuItem.PerformClick())))
+        Meldungen(Sub() Dateiwahl(Csv, Sub() Abbrechen(Sub() mdi.OpenToolStripMenuItem.PerformClick())))
         Assert.Equal(Vorher, File.ReadAllText(model1.PatFile))
     End Sub
 

@@ -130,17 +130,15 @@ Module Programm
     End Sub
 
     ''' <summary>
-    ''' Runs the action and answers the input box it shows with the given text, or cancels it when
-    ''' the text is Nothing.
+    ''' Runs the action and cancels the input box it shows.
     ''' </summary>
-    Public Sub Eingabe(ByVal Antwort As String, ByVal Aktion As Action)
+    Public Sub Abbrechen(ByVal Aktion As Action)
         Dim Uhr As New Timer With {.Interval = 300}
         AddHandler Uhr.Tick, Sub()
                                  For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                                      If f.GetType() Is GetType(Form) AndAlso f.Controls.OfType(Of Button).Any(Function(b) b.Text = "Cancel") Then
                                          Uhr.Stop()
-                                         If Antwort IsNot Nothing Then f.Controls.OfType(Of TextBox).Single().Text = Antwort
-                                         f.Controls.OfType(Of Button).First(Function(b) b.Text = If(Antwort Is Nothing, "Cancel", "OK")).PerformClick()
+                                         f.Controls.OfType(Of Button).First(Function(b) b.Text = "Cancel").PerformClick()
                                      End If
                                  Next
                              End Sub
