@@ -10,6 +10,8 @@ Public Class DREvalThread
     Private _anteil As Integer
     Private success As Boolean
     Public result As Double
+    ' The error that stopped Evaluate, for the caller to report after Join.
+    Public EvalError As Exception
     Private InputParameter() As Parameter
     Private ColumnPointer() As Integer
 
@@ -145,7 +147,7 @@ Public Class DREvalThread
             End With 'DR1
 
         Catch ex As Exception
-            MsgBox(ex.Message)
+            EvalError = ex
         End Try
     End Sub
 End Class

@@ -895,6 +895,7 @@ Public Class DataRec_Application_Form
 
                     For gg = 1 To AllEvalTrCount
                         AllEvalTr(gg).Join()
+                        If AllEval(gg).EvalError IsNot Nothing Then Throw AllEval(gg).EvalError
                     Next
 
                     'End Threads Start

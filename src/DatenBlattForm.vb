@@ -263,7 +263,8 @@ Public Class DatenBlattForm
             model1.LoadPatfile()
             model1.DatenBlatt()
 
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub

@@ -595,8 +595,10 @@ Public Class MischPultForm
             End If
 
             ' Keyboard mode is set before the values are loaded, so each loaded value updates the
-            ' outputs, bars and compensation. The saved mode is restored afterwards.
+            ' outputs and bars. The recipe mode is off while they load, so no compensation
+            ' overwrites a loaded value. The saved mode is restored afterwards.
             RadioButtonTastatur.Checked = True
+            RezepturModus = False
             With model1.Netz1
                 For i As Integer = 1 To .InputCount
                     RezepturStatus(i) = CInt(sr.ReadLine())
@@ -613,7 +615,6 @@ Public Class MischPultForm
                 If Not mode Then
                     RadioButtonSchieber.Checked = True
                 End If
-                RezepturModus = False
                 For i As Integer = 1 To .InputCount
                     If RezepturStatus(i) = 1 Then
                         InpNamesText(i).BackColor = Color.LightBlue
@@ -687,8 +688,8 @@ Public Class MischPultForm
             End With
             sw.Close()
 
-        Catch
-
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 

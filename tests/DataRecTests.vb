@@ -174,6 +174,12 @@ Public Class DataRecTests
             Assert.Equal(CSng(Rec(2, 3)), .YValues(2, 2))
             Assert.Equal("x3", .Parametername)
         End With
+        ' A record with too few fields stops the run with its message, and no line of raw input is
+        ' written as a result.
+        File.WriteAllLines(Measured, {"Nr;x1;x2;x3;x4;x5", "1;4;2;8;5;11", "2;4;2", "3;6;2;10;3;7"})
+        Form.CheckBox1.Checked = False
+        Assert.Single(Meldungen(Sub() Form.Button9.PerformClick()))
+        Assert.Single(File.ReadLines(Form.TextBox7.Text))
     End Sub
 
     Private Function Variance(ByVal x As IEnumerable(Of Double)) As Double

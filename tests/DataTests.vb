@@ -35,6 +35,10 @@ Public Class DataTests
         Dim Texte = Meldungen(Sub() model1.LoadPatfile())
         Assert.Contains(Texte, Function(t) t.Contains(All_Labels(3802, Language)))
         Assert.False(mdi.DatenblattToolStripMenuItem.Enabled)
+        ' The failed read leaves no file open, so the next file loads.
+        model1.PatFile = Beispiel()
+        Assert.Empty(Meldungen(Sub() model1.LoadPatfile()))
+        Assert.Equal(300, model1.Netz1.NNDatages)
     End Sub
 
     <Fact>

@@ -45,6 +45,8 @@ Public Class ToolsTests
             Dim Yout(2) As String
             model1.Netz1.NNFunction(Xin, Yout)
             Assert.Equal(Sformat(CDbl(Yout(2)), 3), CType(Feld("OutValue"), TextBox())(2).Text)
+            ' A file that cannot be written is reported.
+            Assert.Single(Meldungen(Sub() Dateiwahl(Path.Combine(model1.path, "fehlt", "pult.mix"), Sub() .Button8.PerformClick())))
         End With
     End Sub
 
